@@ -1,0 +1,70 @@
+Namespace GestorDocumental
+Partial Class Gest_Docum
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents SplitContainer4 As SplitContainer
+    Friend WithEvents SplitContainer5 As SplitContainer
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents SplitContainer10 As SplitContainer
+    Friend WithEvents SplitContainer11 As SplitContainer
+    Friend WithEvents SplitContainer15 As SplitContainer
+    Friend WithEvents SplitContainer9 As SplitContainer
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents Button30 As Button
+    Friend WithEvents Button19 As Button
+    Friend WithEvents Button18 As Button
+    Friend WithEvents Button17 As Button
+    Friend WithEvents Button16 As Button
+    Friend WithEvents Button15 As Button
+    Friend WithEvents Button1 As Button
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Friend WithEvents Button29 As Button
+    Friend WithEvents Button28 As Button
+    Friend WithEvents Button27 As Button
+    Friend WithEvents Button26 As Button
+    Friend WithEvents Button20 As Button
+    Friend WithEvents Button21 As Button
+    Friend WithEvents Button22 As Button
+    Friend WithEvents Button23 As Button
+    Friend WithEvents Button24 As Button
+    Friend WithEvents Button25 As Button
+    Friend WithEvents ComboBox6 As ComboBox
+    Friend WithEvents ComboBox7 As ComboBox
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents ComboBox5 As ComboBox
+    Friend WithEvents ComboBox4 As ComboBox
+    Friend WithEvents ComboBox3 As ComboBox
+    Friend WithEvents Button44 As Button
+    Friend WithEvents Button8 As Button
+    Friend WithEvents Button7 As Button
+    Friend WithEvents Button6 As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents DateTimePicker1 As DateTimePicker
+    Friend WithEvents TableLayoutPanel7 As TableLayoutPanel
+    Friend WithEvents ComboBox8 As ComboBox
+    Friend WithEvents Button38 As Button
+    Friend WithEvents Button37 As Button
+    Friend WithEvents Button36 As Button
+    Friend WithEvents Button34 As Button
+    Friend WithEvents Button32 As Button
+    Friend WithEvents Button33 As Button
+    Friend WithEvents SplitContainer13 As SplitContainer
+    Friend WithEvents TableLayoutPanel8 As TableLayoutPanel
+    Friend WithEvents Button42 As Button
+    Friend WithEvents Button41 As Button
+    Friend WithEvents Button55 As Button
+    Friend WithEvents Button56 As Button
+    Friend WithEvents ComboBox12 As ComboBox
+    Friend WithEvents ComboBox13 As ComboBox
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents SplitContainer8 As SplitContainer
+    Friend WithEvents TableLayoutPanel5 As TableLayoutPanel
+    Friend WithEvents Button10 As Button
+    Friend WithEvents Button9 As Button
+    Friend WithEvents SplitContainer3 As SplitContainer
+    Friend WithEvents SplitContainer12 As SplitContainer
+End Class
+End Namespace
