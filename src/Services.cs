@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Web;
 using System.Web.Services;
-using VELMERA.VUI.Conexion;
 using System.Net.Http;
 using System.Text;
 using System.IO;
@@ -25,7 +24,7 @@ namespace GestorDocumental
     public class Services : System.Web.Services.WebService
     {
         private SqlCommand command = new SqlCommand();
-        private cls_Conexion objConexion = new cls_Conexion();
+        private clsConexion objConexion = new clsConexion();
         cls_Token objToken = new cls_Token();
         cls_FuncionesAura Aura = new cls_FuncionesAura();
 
@@ -446,7 +445,7 @@ namespace GestorDocumental
         public string ValidaToken(string pm_Usuario, string pm_Clave, string pm_Ambiente)
         {
             SqlCommand command = new SqlCommand();
-            cls_Conexion objAcceso = new cls_Conexion();
+            clsConexion objAcceso = new clsConexion();
             string resultado = "vacio";
 
             try
