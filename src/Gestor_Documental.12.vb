@@ -233,7 +233,7 @@ Partial Public Class Gestor_Documental
             If archivo.Name.Split(".")(0) <> "" Then
                 Dim carpeta_descarga As String = "C:\Gestor_Documental\Descargas\"
 
-                Dim estwr As IO.FileStream = File.OpenWrite(Path.Combine(carpeta_descarga, archivo.Name))
+                Dim estwr As System.IO.FileStream = File.OpenWrite(Path.Combine(carpeta_descarga, archivo.Name))
                 sftp.DownloadFile(archivo.FullName, estwr)
                 estwr.Close()
 

@@ -356,6 +356,84 @@ Partial Public Class Gestor_Documental
         tlp_archivos.Controls.Add(gb, 0, 1)
     End Sub
 
+    Sub Abrir_gb_opendirectory(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
+            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+        End If
+        Dim gb As New GroupBox
+        gb = Gb_leer_correos("gb_openfile_directory", "Explorar Archivos")
+        tlp_archivos.Controls.Add(gb, 0, 1)
+    End Sub
+    Sub Abrir_gb_opencola(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
+            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+        End If
+        Dim gb As New GroupBox
+        gb = Gb_opencola("gb_opencola", "Explorar ColaDoc")
+        tlp_archivos.Controls.Add(gb, 0, 1)
+    End Sub
+    Public Function Gb_empleados(ByVal nombre As String, ByVal txt_gb As String) As GroupBox
+        Dim gb As New GroupBox With {
+            .Name = nombre,
+            .Text = txt_gb,
+            .Dock = DockStyle.Fill
+        }
+        gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
+        Dim tlp As New TableLayoutPanel
+        tlp = crear_tlp(2, 2, "tlp_new_empleados")
+
+        Dim bt_empleado As New Button
+        bt_empleado = Crear_cuadro_herramienta(5, "bt_empleado", "Empleado", 0, 1)
+        AddHandler bt_empleado.Click, AddressOf Seleccionar_boton
+
+        Dim txt_nombre As New TextBox
+        txt_nombre = Crear_cuadro_herramienta(2, "txt_nombre", yo(), 0, 1)
+        txt_nombre.ReadOnly = True
+
+        Dim lbx_nombre As New ListBox With {
+            .Name = "lbx_nombre",
+            .Dock = DockStyle.Fill,
+            .Visible = False
+        }
+
+        tlp.Controls.Add(bt_empleado, 0, 0)
+        tlp.Controls.Add(txt_nombre, 1, 0)
+        tlp.Controls.Add(lbx_nombre, 1, 1)
+
+        gb.Controls.Add(tlp)
+        For Each control As Control In gb.Controls
+            control.Font = New Font(gb.Font, FontStyle.Regular)
+        Next
+        Return gb
+    End Function
+    Public Function Gb_delegaciones(ByVal nombre As String, ByVal txt_gb As String) As GroupBox
+        Dim gb As New GroupBox With {
+            .Name = nombre,
+            .Text = txt_gb,
+            .Dock = DockStyle.Fill
+        }
+        gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
+        Dim tlp As New TableLayoutPanel
+        tlp = crear_tlp(2, 1, "tlp_new_delegaciones")
+
+        Dim bt_delegacion As New Button
+        bt_delegacion = Crear_cuadro_herramienta(5, "bt_delegacion", "Delegación", 0, 1)
+        AddHandler bt_delegacion.Click, AddressOf Seleccionar_boton
+
+        Dim cb_delegaciones As New ComboBox
+        cb_delegaciones = Crear_cuadro_herramienta(1, "cb_delegaciones", "", 0, 1)
+        cargar_combobox(cb_delegaciones, consulta_datatable("SELECT id_delegacion, delegacion FROM delegaciones ORDER BY delegacion"), "delegacion", "id_delegacion")
+
+        tlp.Controls.Add(bt_delegacion, 0, 0)
+        tlp.Controls.Add(cb_delegaciones, 1, 0)
+
+        gb.Controls.Add(tlp)
+        For Each control As Control In gb.Controls
+            control.Font = New Font(gb.Font, FontStyle.Regular)
+        Next
+        Return gb
+    End Function
+
 #End Region
 
 End Class

@@ -358,7 +358,7 @@ Partial Public Class Gestor_Documental
             lbl.Text = texto
             lbl.Dock = DockStyle.Fill
             lbl.Margin = New Padding(1)
-            lbl.TextAlign = Drawing.ContentAlignment.MiddleCenter
+            lbl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
             lbl.Tag = tag
             lbl.Enabled = isEnable
             objeto = lbl
@@ -374,7 +374,7 @@ Partial Public Class Gestor_Documental
             bt.FlatAppearance.BorderSize = 1
             bt.FlatAppearance.BorderColor = Color.DarkGray
             bt.BackColor = Color.Transparent
-            bt.TextAlign = Drawing.ContentAlignment.MiddleCenter
+            bt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
             bt.Enabled = isEnable
             objeto = bt
         ElseIf id_cuadro_herramienta = 6 Then
@@ -383,7 +383,7 @@ Partial Public Class Gestor_Documental
             ckb.Text = texto
             ckb.Dock = DockStyle.Fill
             ckb.Margin = New Padding(1)
-            ckb.TextAlign = Drawing.ContentAlignment.MiddleCenter
+            ckb.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
             ckb.Tag = tag
             ckb.Enabled = isEnable
             ckb.Checked = False

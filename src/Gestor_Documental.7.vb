@@ -178,7 +178,7 @@ Partial Public Class Gestor_Documental
 
     End Sub
     Public Function update_tabla_gestorDocumental_gestion_upload_cola(ByVal id_colaupload As Integer, hsh As Hashtable) As String
-        Dim obj_funciones = New Funciones(_auth_id, _permisos)
+        Dim obj_funciones = Me
 
         Dim cod_empleado, id_delegacion, id_modulo, id_submodulo, id_tipo_fichero As Integer
         ' Keys missing from hsh leave their variable at 0, not -1, so only an explicit -1 becomes
