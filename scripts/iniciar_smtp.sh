@@ -21,17 +21,27 @@ for p in openssl ca-certificates ca-certificates-mono; do
     dpkg -s "$p" >/dev/null 2>&1 || { apt-get update >/dev/null && apt-get install -y "$p" >/dev/null; }
 done
 
-# Certificados
+# Certificados. El nombre 127.0.0.1 va también como DNS: la validación de Mono (btls) compara el
+# host pedido solo con los nombres DNS del certificado.
 mkdir -p "$DIR_CERT"
-if [ ! -f "$DIR_CERT/servidor.crt" ] || [ ! -f "$DIR_CERT/ca.crt" ]; then
+EXT="subjectAltName=DNS:$HOST,DNS:localhost,DNS:127.0.0.1,IP:127.0.0.1
+basicConstraints=CA:FALSE
+keyUsage=critical,digitalSignature,keyEncipherment
+extendedKeyUsage=serverAuth"
+if [ ! -f "$DIR_CERT/ca.crt" ] || [ ! -f "$DIR_CERT/ca.key" ]; then
     openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=CA local del rele SMTP" \
         -addext "basicConstraints=critical,CA:TRUE" -addext "keyUsage=critical,keyCertSign,cRLSign" \
         -keyout "$DIR_CERT/ca.key" -out "$DIR_CERT/ca.crt" 2>/dev/null
+    rm -f "$DIR_CERT/servidor.crt"
+fi
+if [ ! -f "$DIR_CERT/servidor.crt" ] || [ "$(cat "$DIR_CERT/servidor.ext" 2>/dev/null)" != "$EXT" ]; then
+    echo "$EXT" > "$DIR_CERT/servidor.ext"
     openssl req -newkey rsa:2048 -nodes -subj "/CN=$HOST" \
         -keyout "$DIR_CERT/servidor.key" -out "$DIR_CERT/servidor.csr" 2>/dev/null
-    printf "subjectAltName=DNS:%s,DNS:localhost,IP:127.0.0.1\nbasicConstraints=CA:FALSE\nkeyUsage=critical,digitalSignature,keyEncipherment\nextendedKeyUsage=serverAuth\n" "$HOST" > "$DIR_CERT/servidor.ext"
     openssl x509 -req -in "$DIR_CERT/servidor.csr" -CA "$DIR_CERT/ca.crt" -CAkey "$DIR_CERT/ca.key" \
         -CAcreateserial -days 3650 -extfile "$DIR_CERT/servidor.ext" -out "$DIR_CERT/servidor.crt" 2>/dev/null
+    # Un relé en marcha aún presenta el certificado anterior
+    [ -f /tmp/relay_smtp.pid ] && kill "$(cat /tmp/relay_smtp.pid)" 2>/dev/null && sleep 1
 fi
 if ! cmp -s "$DIR_CERT/ca.crt" /usr/local/share/ca-certificates/relay_smtp_ca.crt; then
     cp "$DIR_CERT/ca.crt" /usr/local/share/ca-certificates/relay_smtp_ca.crt
@@ -48,6 +58,7 @@ if ! escucha; then
         || { cat /tmp/relay_smtp_build.log; exit 1; }
     mkdir -p /tmp/smtp_buzon
     nohup dotnet /tmp/relay_smtp_bin/RelaySmtp.dll "$RAIZ/stubs/Smtp/relay.conf" >/tmp/relay_smtp.log 2>&1 &
+    echo $! > /tmp/relay_smtp.pid
     for i in $(seq 60); do escucha && break; sleep 1; done
     escucha || { cat /tmp/relay_smtp.log; exit 1; }
 fi
