@@ -1,8 +1,7 @@
-using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
-using System.Threading;
+using MimeKit;
 
 namespace Notificaciones.Tests
 {
@@ -20,23 +19,11 @@ namespace Notificaciones.Tests
             return new HashSet<string>(Directory.GetFiles(Carpeta, "*.eml"));
         }
 
-        /// <summary>Textos de los mensajes llegados desde la foto "antes", en orden de llegada.</summary>
-        public static List<string> Nuevos(HashSet<string> antes)
+        /// <summary>Mensajes llegados desde la foto "antes", en orden de llegada.</summary>
+        public static List<MimeMessage> Nuevos(HashSet<string> antes)
         {
             return Mensajes().Where(f => !antes.Contains(f)).OrderBy(f => Path.GetFileName(f))
-                .Select(f => File.ReadAllText(f)).ToList();
-        }
-
-        /// <summary>Valor de una cabecera del mensaje guardado (sin desplegar líneas continuadas).</summary>
-        public static string Cabecera(string mensaje, string nombre)
-        {
-            foreach (string linea in mensaje.Split(new[] { "\r\n" }, StringSplitOptions.None))
-            {
-                if (linea.Length == 0) break;
-                if (linea.StartsWith(nombre + ":", StringComparison.OrdinalIgnoreCase))
-                    return linea.Substring(nombre.Length + 1).Trim();
-            }
-            return null;
+                .Select(f => MimeMessage.Load(f)).ToList();
         }
     }
 }

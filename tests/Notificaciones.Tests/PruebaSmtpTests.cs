@@ -33,12 +33,12 @@ namespace Notificaciones.Tests
             Assert.Contains("Email sent successfully!", salida);
             Assert.DoesNotContain("Error:", salida);
 
-            string mensaje = Assert.Single(Buzon.Nuevos(antes));
-            Assert.Equal("apikey", Buzon.Cabecera(mensaje, "X-Relay-Usuario"));
-            Assert.Equal("notificaciones@mail.example", Buzon.Cabecera(mensaje, "X-Relay-Remitente"));
-            Assert.Equal("destinatario@mail.example", Buzon.Cabecera(mensaje, "X-Relay-Destinatarios"));
-            Assert.Equal("SendGrid SMTP Test with MailKit", Buzon.Cabecera(mensaje, "Subject"));
-            Assert.Contains("Hello! This is a test email sent through SendGrid SMTP using MailKit.", mensaje);
+            var mensaje = Assert.Single(Buzon.Nuevos(antes));
+            Assert.Equal("apikey", mensaje.Headers["X-Relay-Usuario"]);
+            Assert.Equal("notificaciones@mail.example", mensaje.Headers["X-Relay-Remitente"]);
+            Assert.Equal("destinatario@mail.example", mensaje.Headers["X-Relay-Destinatarios"]);
+            Assert.Equal("SendGrid SMTP Test with MailKit", mensaje.Subject);
+            Assert.Equal("Hello! This is a test email sent through SendGrid SMTP using MailKit.", mensaje.TextBody.Trim());
         }
     }
 }
