@@ -319,7 +319,7 @@ Partial Public Class Gest_Docum
 
 
                     ' A new SFTP connection is opened for each leaf node exported.
-                    Dim client As New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD")
+                    Dim client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
                     client.Connect()
 
                     Dim items As IEnumerable(Of Sftp.SftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")
@@ -379,7 +379,7 @@ Partial Public Class Gest_Docum
                 Else
                     If nodo_hijos.Text <> "-1" Then
 
-                        Dim client As New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD")
+                        Dim client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
                         client.Connect()
 
                         Dim items As IEnumerable(Of Sftp.SftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")

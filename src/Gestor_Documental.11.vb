@@ -193,7 +193,7 @@ Partial Public Class Gestor_Documental
             End If
         Next
 
-        Dim cliente_sftp As SftpClient = New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD")
+        Dim cliente_sftp As SftpClient = New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
         cliente_sftp.Connect()
 
         If Not cliente_sftp.Exists(ruta_destino) Then

@@ -193,7 +193,7 @@ Partial Public Class Gestor_Documental
 
         Dim ruta_actual As String = "/var/www/html/portalSolvirel/uploads/cola_pendientes/" & archivo & "." & extension
 
-        Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+        Dim sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
         sftp.Connect()
         sftp.RenameFile(ruta_actual, ruta_destino & "/" & archivo & "." & extension)
 
@@ -223,7 +223,7 @@ Partial Public Class Gestor_Documental
         Dim hash As String
 
         Dim y As New List(Of Hashtable)
-        Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+        Dim sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
 
         sftp.Connect()
         Dim listaArchivos = sftp.ListDirectory(ruta)

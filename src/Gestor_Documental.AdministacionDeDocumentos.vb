@@ -74,7 +74,7 @@ Partial Public Class Gestor_Documental
         borrar_archivo_visor()
 
 
-        Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD")
+        Dim sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
         sftp.Connect()
 
 

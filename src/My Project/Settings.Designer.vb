@@ -76,6 +76,20 @@ Namespace My
                 Me("StrCarpeta") = Value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")> _
+        Public ReadOnly Property ServidorSftp() As String
+            Get
+                Return CType(Me("ServidorSftp"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("SFTP_PASSWORD")> _
+        Public ReadOnly Property ClaveSftp() As String
+            Get
+                Return CType(Me("ClaveSftp"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
