@@ -241,7 +241,7 @@ namespace GestorDocumental
 
                     string nombreArchivo = pm_Referencia + ".zip";
 
-                    respuesta.Resultado = Aura.m_IntegrarDocumentos(idProceso, pm_Ambiente, bytes, nombreArchivo, Convert.ToInt32(pm_IdBiblioteca));
+                    respuesta.Resultado = Aura.m_IntegrarDocumentos(idProceso, pm_Ambiente, bytes, nombreArchivo, Convert.ToInt32(pm_IdBibliotecaDestino));
                     respuesta.CodigoDevolucion = "Consulta realizada";
                 }
                 else
