@@ -594,9 +594,11 @@ Partial Public Class DividirPdf
 
                     carpeta_destino = ruta_archivo_crear
 
-                    Dim bmp As Bitmap = Bitmap.FromFile("C:\Users\usuario.ejemplo\Documents\archivos pdf en escritorio\Nueva carpeta\boton_0.png")
+                    ' Imagen en blanco del tamaño de la miniatura: la página no se dibuja.
+                    Dim bmp As Bitmap = New Bitmap(232, 232)
 
-                    Dim miniatura_pdf As panel_miniaturas = New panel_miniaturas(bmp, x)
+                    ' Las casillas de páginas cuentan desde 1.
+                    Dim miniatura_pdf As panel_miniaturas = New panel_miniaturas(bmp, x + 1)
 
 
                     tlp.Controls.Add(miniatura_pdf, contador_columna, contador_fila)

@@ -35,8 +35,8 @@ Public Class panel_miniaturas
         ' Establecer la imagen de la miniatura en el PictureBox
         Me.pb_pagina_pdf.Image = Me.img_1
 
-        ' Obtener el formulario DividirPdf y asignar el controlador de eventos
-        Dim a As New DividirPdf
+        ' Obtener el formulario DividirPdf que contiene la miniatura y asignar el controlador de eventos
+        Dim a As DividirPdf = Me.FindForm()
 
         ' Registrar el controlador de evento en el formulario DividirPdf
         AddHandler Me.bt_ok.Click, AddressOf a.miniaturas
