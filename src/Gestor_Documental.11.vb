@@ -172,7 +172,7 @@ Partial Public Class Gestor_Documental
             values_tipo_fichero = ", " & id_tipo_fichero
         End If
         Dim extension As String = ruta.Split(".")(ruta.Split(".").Count - 1)
-        Dim nombre_archivo As String = ruta.Split("\")(ruta.Split("\").Count - 1).Split(".")(0)
+        Dim nombre_archivo As String = Path.GetFileName(ruta).Split(".")(0)
         ruta = ruta.Substring(0, ruta.Length - nombre_archivo.Length)
         Dim sql_ins As String = "INSERT INTO uploads (nombre_fichero, extension, id_estado, id_empleado_upload, fh_upload, tam_bytes, hash" & link_tipo_fichero & ") " &
                                 "VALUES ('" & nombre_archivo.Replace("\", "\\").Replace("'", "''") & "', '" & extension.Replace("\", "\\").Replace("'", "''") & "', 3, " & _auth_id & ", Now(), " & tam_bytes & ", '" & hash.Replace("\", "\\").Replace("'", "''") & "'" & vbCrLf & values_tipo_fichero & ")"

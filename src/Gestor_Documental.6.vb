@@ -369,7 +369,7 @@ Siguiente:
 
             Case Else
 
-                System.IO.Directory.SetCurrentDirectory(System.IO.Directory.GetCurrentDirectory & "\" & LstCarpetas.SelectedItem)
+                System.IO.Directory.SetCurrentDirectory(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, LstCarpetas.SelectedItem))
 
         End Select
 

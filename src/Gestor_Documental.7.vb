@@ -74,7 +74,7 @@ Partial Public Class Gestor_Documental
 
         For c = 0 To LstArchivos_enviar_a_coladoc.SelectedItems.Count - 1
             ruta_archivo = LstArchivos_enviar_a_coladoc.SelectedItems(c)
-            ruta_archivo = (desc_lote_carga & "\" & LstArchivos_enviar_a_coladoc.SelectedItems(c))
+            ruta_archivo = Path.Combine(desc_lote_carga, LstArchivos_enviar_a_coladoc.SelectedItems(c))
             ' The extension is the text after the last dot, so "C:\a\x.v2.pdf" gives "pdf". A name
             ' with no dot yields the whole path.
             ext = ruta_archivo.Split("."c)(ruta_archivo.Split("."c).Count - 1)

@@ -80,7 +80,7 @@ Partial Public Class Gestor_Documental
             Next
 
             ' For example, origen "C:\docs" and item "a.pdf" give "C:\docs\a.pdf".
-            Dim ruta_archivo As String = carpeta_origen + "\" + archivo
+            Dim ruta_archivo As String = System.IO.Path.Combine(carpeta_origen, archivo)
             ' This is the text after the last dot, so "informe.v2.pdf" gives "pdf". A name without
             ' a dot yields the whole path.
             Dim extension As String = ruta_archivo.Split(".")(ruta_archivo.Split(".").Count - 1)

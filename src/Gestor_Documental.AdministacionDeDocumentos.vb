@@ -20,7 +20,7 @@ Partial Public Class Gestor_Documental
                 lb_origen.Text = ruta_dir
             End If
         Next
-        ruta_dir = ruta_dir & "\" & LstArchivos.SelectedItem
+        ruta_dir = Path.Combine(ruta_dir, LstArchivos.SelectedItem)
         datos_archivos(ruta_dir)
         abrir_doc(ruta_dir)
 

@@ -68,7 +68,7 @@ Partial Public Class Gestor_Documental
         ' One grid row per file. Origin "C:\docs" and name "a.pdf" give "C:\docs\a.pdf".
         For i As Integer = 0 To dtg_multiple.Rows.Count - 1
             Dim nom_doc As String = dtg_multiple.Rows(i).Cells("Archivo").Value
-            Dim ruta_completa As String = ruta_origen & "\" & nom_doc
+            Dim ruta_completa As String = IO.Path.Combine(ruta_origen, nom_doc)
 
             'Comprobar si archivo esta subido o no
             Dim ext_doc As String = ruta_completa.Split(".")(ruta_completa.Split(".").Count - 1)

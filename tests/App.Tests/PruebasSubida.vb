@@ -1,0 +1,220 @@
+Imports System.IO
+Imports System.Reflection
+Imports GestorDocumental
+Imports MySqlConnector
+Imports Renci.SshNet
+
+' Datos que necesita una ejecución del formulario de subida: un módulo, un submódulo y un tipo de
+' fichero nuevos, con su ruta de destino en el servidor SFTP, su tabla destino y dos campos
+' requeridos (id_delegacion, principal, buscado en delegaciones; num_documento, texto libre).
+Public Class DatosSubida
+    Public Const Usuario As String = "5647"
+    Public ReadOnly Sello As String = DateTime.Now.ToString("MMddHHmmssfff")
+    Public ReadOnly IdModulo, IdSubmodulo, IdTipo, IdDelegacion, IdGestor As Integer
+    Public ReadOnly RutaDestino As String
+    Public Const ColaPendientes As String = "/var/www/html/portalSolvirel/uploads/cola_pendientes"
+    Public Const TablaDestino As String = "docs_prueba_subida"
+    Public ReadOnly Carpeta As String
+
+    Public Sub New()
+        RutaDestino = "/var/www/html/portalSolvirel/uploads/prueba_" & Sello
+        Carpeta = Path.Combine(Path.GetTempPath(), "subida_" & Sello)
+        Directory.CreateDirectory(Carpeta)
+        Ejecutar("CREATE TABLE IF NOT EXISTS " & TablaDestino & " (id INT AUTO_INCREMENT PRIMARY KEY, id_upload INT, id_delegacion INT, num_documento VARCHAR(50), f_crear DATETIME, e_crear INT)")
+        IdDelegacion = Insertar("INSERT INTO delegaciones (delegacion) VALUES (@v)", "DLG" & Sello)
+        Insertar("INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, delegacion_domicilio) VALUES (" & Usuario & ", 'ANA', 'GARCIA', 'ANA GARCIA', @v) ON DUPLICATE KEY UPDATE delegacion_domicilio = IFNULL(delegacion_domicilio, @v)", "DLG" & Sello)
+        IdModulo = Insertar("INSERT INTO modulos (modulo) VALUES (@v)", "Módulo " & Sello)
+        IdSubmodulo = Insertar("INSERT INTO submodulos (id_modulo, submodulo) VALUES (" & IdModulo & ", @v)", "Submódulo " & Sello)
+        IdTipo = Insertar("INSERT INTO tipos_ficheros (id_submodulo, tipo_fichero) VALUES (" & IdSubmodulo & ", @v)", "Tipo " & Sello)
+        Dim idRuta = Insertar("INSERT INTO rutas (ruta) VALUES (@v)", RutaDestino)
+        IdGestor = Insertar("INSERT INTO gestorDocumental_gestion_upload (id_tipo_fichero, documento, tabla_upload, id_ruta) VALUES (" & IdTipo & ", @v, '" & TablaDestino & "', " & idRuta & ")", "Documento " & Sello)
+        Ejecutar("INSERT INTO gestorDocumental_gestion_upload_campos (id_gestordocumental, cod_campo, nombre_button, tabla_origen_campo, campo_id_tabla, campo_visible_tabla, tipo_campo, setcolumnspan, is_enable, is_principal, is_visible_campo_requerido) VALUES " &
+                 "(" & IdGestor & ", 'id_delegacion', 'Delegación', 'delegaciones', 'id_delegacion', 'delegacion', 2, 3, 1, '1', '1'), " &
+                 "(" & IdGestor & ", 'num_documento', 'Nº documento', NULL, NULL, NULL, 2, 3, 1, '0', '1')")
+    End Sub
+
+    Public Shared Function Conectar() As MySqlConnection
+        Dim cn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("intranet").ConnectionString)
+        cn.Open()
+        Return cn
+    End Function
+
+    Public Shared Sub Ejecutar(sql As String)
+        Using cn = Conectar(), cmd As New MySqlCommand(sql, cn)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Shared Function Insertar(sql As String, valor As String) As Integer
+        Using cn = Conectar(), cmd As New MySqlCommand(sql & "; SELECT LAST_INSERT_ID()", cn)
+            cmd.Parameters.AddWithValue("@v", valor)
+            Return CInt(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    Public Shared Function Filas(sql As String) As DataTable
+        Using cn = Conectar(), da As New MySqlDataAdapter(sql, cn)
+            Dim dt As New DataTable
+            da.Fill(dt)
+            Return dt
+        End Using
+    End Function
+
+    Public Shared Function Sftp() As SftpClient
+        Dim c As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+        c.Connect()
+        Return c
+    End Function
+
+    Public Shared Function Md5(ruta As String) As String
+        Return BitConverter.ToString(System.Security.Cryptography.MD5.Create().ComputeHash(File.ReadAllBytes(ruta))).Replace("-", "")
+    End Function
+
+    ' PDF de prueba con páginas en blanco; el título lo hace único, y con él su MD5.
+    Public Function NuevoPdf(nombre As String, paginas As Integer) As String
+        Dim doc As New PdfSharp.Pdf.PdfDocument()
+        doc.Info.Title = nombre & " " & Guid.NewGuid().ToString()
+        For i = 1 To paginas
+            doc.AddPage()
+        Next
+        Dim ruta = Path.Combine(Carpeta, nombre)
+        doc.Save(ruta)
+        Return ruta
+    End Function
+End Class
+
+Public Class PruebasSubida
+    Implements IClassFixture(Of DatosSubida), IDisposable
+
+    Private ReadOnly datos As DatosSubida
+    Private ReadOnly frm As Gestor_Documental
+    Private ReadOnly directorioInicial As String = Directory.GetCurrentDirectory()
+
+    Public Sub New(datos As DatosSubida)
+        Me.datos = datos
+        My.Settings.ChkCarpeta = False
+        My.Settings.ChkUnidad = False
+        frm = New Gestor_Documental() With {._auth_id = DatosSubida.Usuario}
+        frm.Show()
+        Dialogos.Esperar(300)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        frm.Dispose()
+        Directory.SetCurrentDirectory(directorioInicial)
+    End Sub
+
+    Private Function Grupo(contenedor As Control, nombre As String) As GroupBox
+        Return frm.ObtenerControles(Of GroupBox)(contenedor).FirstOrDefault(Function(g) g.Name = nombre)
+    End Function
+
+    Private Function Control_(Of T As Control)(contenedor As Control, nombre As String) As T
+        Return frm.ObtenerControles(Of T)(contenedor).FirstOrDefault(Function(c) c.Name = nombre)
+    End Function
+
+    Private Function Rejilla() As DataGridView
+        Return Control_(Of DataGridView)(frm.tlp_archivos, "dtg_multiple")
+    End Function
+
+    ' Pulsa un botón con el ratón (MouseUp y Click con MouseEventArgs, como un clic real).
+    Private Sub Pulsar(c As Control, Optional boton As MouseButtons = MouseButtons.Left)
+        Dim args As New MouseEventArgs(boton, 1, 5, 5, 0)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
+        If boton = MouseButtons.Left Then GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
+        Dialogos.Esperar(50)
+    End Sub
+
+    ' D4: módulo -> submódulo -> tipo de fichero, y el tipo muestra sus campos y la rejilla.
+    Private Sub Clasificar()
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "tipos_ficheros"), datos.IdTipo.ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub D4_Clasificar_MuestraCamposYRejillaDelTipo()
+        Clasificar()
+        Dim campos = Grupo(frm.tlp_archivos, "gb_campo_requerido")
+        Assert.NotNull(campos)
+        Assert.Equal({"id_delegacion", "num_documento"}, frm.ObtenerControles(Of Button)(campos).Select(Function(b) b.Name).Where(Function(n) Not n.StartsWith("bt_")).OrderBy(Function(n) n).ToArray())
+        Assert.Equal(datos.RutaDestino, Control_(Of TextBox)(campos, "tb_ruta").Text)
+        Assert.Equal({"Archivo", "id_delegacion", "num_documento"}, Rejilla().Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray())
+        Assert.Equal(datos.IdTipo, frm.colas_seleccionadas()("id_tipo_fichero"))
+    End Sub
+
+    ' Cuadro de un campo requerido: el control a la derecha de su botón.
+    Private Function Caja(campo As String) As Control
+        Dim tlp = Control_(Of TableLayoutPanel)(frm.tlp_archivos, "tlp_gb_campo_requerido")
+        Dim pos = tlp.GetPositionFromControl(Control_(Of Button)(tlp, campo))
+        Return tlp.GetControlFromPosition(pos.Column + 1, pos.Row)
+    End Function
+
+    Private Sub Accion(nombre As String)
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_archivos, "gb_botones_origen"), nombre))
+    End Sub
+
+    Private Sub Elegir(lista As ListBox, elemento As String)
+        lista.SelectedIndex = lista.Items.IndexOf(elemento)
+        Dialogos.Esperar(50)
+    End Sub
+
+    ' D6 hasta la carpeta de prueba: "Explorar Archivos", /, tmp, subida_...
+    Private Function AbrirCarpetaDePrueba() As ListBox
+        Accion("bt_explorar_archivos")
+        Dim panel = Grupo(frm.tlp_archivos, "gb_openfile_directory")
+        Assert.Same(panel, frm.tlp_archivos.GetControlFromPosition(0, 1))
+        Dim carpetas = Control_(Of ListBox)(panel, "LstCarpetas")
+        For Each parte In datos.Carpeta.Trim("/"c).Split("/"c)
+            Elegir(carpetas, parte)
+        Next
+        Return Control_(Of ListBox)(panel, "LstArchivos")
+    End Function
+
+    ' D5: clic izquierdo copia el valor del campo a la rejilla; clic derecho marca el campo como filtro.
+    <Fact>
+    Public Sub D5_BotonesDeCampo_CopianALaRejillaOMarcanFiltro()
+        datos.NuevoPdf("d5_a.pdf", 1)
+        datos.NuevoPdf("d5_b.pdf", 1)
+        Clasificar()
+        AbrirCarpetaDePrueba()
+        Dim campos = Grupo(frm.tlp_archivos, "gb_campo_requerido")
+        Caja("num_documento").Text = "FAC-5"
+        Dim boton = Control_(Of Button)(campos, "num_documento")
+        Pulsar(boton)
+        Dim filas = Rejilla().Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Archivo").Value).StartsWith("d5_")).ToList()
+        Assert.Equal(2, filas.Count)
+        Assert.All(filas, Sub(r) Assert.Equal("FAC-5", r.Cells("num_documento").Value))
+        Pulsar(boton, MouseButtons.Right)
+        Assert.Equal(1, CInt(boton.Tag))
+        Pulsar(boton, MouseButtons.Right)
+        Assert.Equal(0, CInt(boton.Tag))
+    End Sub
+
+    ' D6: carpetas y archivos; al elegir uno, páginas, tamaño, MD5 y vista previa en el visor.
+    <Fact>
+    Public Sub D6_ExplorarArchivos_DatosDelArchivoYVistaPrevia()
+        Dim ruta = datos.NuevoPdf("d6.pdf", 2)
+        Dim archivos = AbrirCarpetaDePrueba()
+        Dim panel = Grupo(frm.tlp_archivos, "gb_openfile_directory")
+        Assert.Contains("d6.pdf", archivos.Items.Cast(Of String))
+        Dim mensajes = Dialogos.CerrandoMensajes(Sub() Elegir(archivos, "d6.pdf"))
+        Assert.Empty(mensajes)
+        Assert.Equal("2", Control_(Of TextBox)(panel, "txtb_total_pag").Text)
+        Assert.Equal(Math.Round(New FileInfo(ruta).Length / 1024, 2) & " KB", Control_(Of TextBox)(panel, "txtb_tamano").Text)
+        Assert.Equal(DatosSubida.Md5(ruta), Control_(Of TextBox)(panel, "txtb_hash").Text)
+        Dim visor = frm.pnl_visor.Controls.OfType(Of AxAcroPDFLib.AxAcroPDF).Single()
+        Assert.Equal(ruta, visor.src)
+    End Sub
+
+    ' Regla de D6, D9 y D10: un archivo cuyo MD5 ya está en uploads se avisa y cuenta como subido.
+    <Fact>
+    Public Sub Md5Repetido_AvisaYCuentaComoSubido()
+        Dim nuevo = datos.NuevoPdf("md5_nuevo.pdf", 1)
+        Dim repetido = datos.NuevoPdf("md5_repetido.pdf", 1)
+        DatosSubida.Ejecutar("INSERT INTO uploads (nombre_fichero, extension, hash) VALUES ('otro_nombre', 'pdf', '" & DatosSubida.Md5(repetido) & "')")
+        Assert.Equal({"El documento ya existe en la base de datos"}, Dialogos.CerrandoMensajes(Sub() frm.datos_archivos(repetido)))
+        Assert.Empty(Dialogos.CerrandoMensajes(Sub() frm.datos_archivos(nuevo)))
+        Assert.True(frm.existe_upload(repetido))
+        Assert.False(frm.existe_upload(nuevo))
+    End Sub
+End Class
