@@ -89,6 +89,7 @@ Partial Public Class Gestor_Documental
                 hsh_archivos_nuevos.Add("tamano", leng)
                 hsh_archivos_nuevos.Add("hash", hash_archivo)
                 hsh_archivos_nuevos.Add("extension", ext)
+                hsh_archivos_nuevos.Add("archivo", LstArchivos_enviar_a_coladoc.SelectedItems(c))
                 hsh_archivos_carga.Add(hsh_archivos_nuevos)
             Else
                 ' el registro existe , se insertará  

@@ -78,10 +78,10 @@ Partial Public Class Gestor_Documental
         sftp.Connect()
 
 
-        Dim directory_tipo_files As IEnumerable(Of Sftp.SftpFile) = sftp.ListDirectory(directory_tipo)
+        Dim directory_tipo_files As IEnumerable(Of Sftp.ISftpFile) = sftp.ListDirectory(directory_tipo)
 
 
-        For Each Directory_file As Sftp.SftpFile In directory_tipo_files
+        For Each Directory_file As Sftp.ISftpFile In directory_tipo_files
             ' Names whose part before the first dot is empty, such as "." and "..", are skipped so
             ' CDbl never sees an empty string; any other non-numeric name makes CDbl throw.
             If Directory_file.Name.Split(".")(0).Length > 0 Then

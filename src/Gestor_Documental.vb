@@ -222,8 +222,8 @@ Partial Public Class Gestor_Documental
     Friend WithEvents Button1 As Button
 
     Private Function Crear_directorio(ruta As String) As String
-        If Not System.IO.Directory.Exists(ruta) Then
-            System.IO.Directory.CreateDirectory(ruta)
+        If Not System.IO.Directory.Exists(ruta.Replace("\", System.IO.Path.DirectorySeparatorChar)) Then
+            System.IO.Directory.CreateDirectory(ruta.Replace("\", System.IO.Path.DirectorySeparatorChar))
         End If
         ' The result always ends in "\". A path that already ends in "\", like the one in Load,
         ' comes back with two. CreateDirectory also creates any missing parent folders.

@@ -70,14 +70,31 @@ Public Class DatosSubida
         Return BitConverter.ToString(System.Security.Cryptography.MD5.Create().ComputeHash(File.ReadAllBytes(ruta))).Replace("-", "")
     End Function
 
+    ' Documento ya en cola_pendientes: fila de uploads, archivo <id_upload>.pdf por SFTP y fila de cola.
+    Public Function EnCola(ruta As String) As Integer
+        Dim idUpload = Insertar("INSERT INTO uploads (nombre_fichero, extension, hash, tam_bytes) VALUES (@v, 'pdf', '" & Md5(ruta) & "', " & New FileInfo(ruta).Length & ")", Path.GetFileNameWithoutExtension(ruta))
+        Using c = Sftp(), f = File.OpenRead(ruta)
+            c.UploadFile(f, ColaPendientes & "/" & idUpload & ".pdf")
+        End Using
+        Insertar("INSERT INTO gestorDocumental_gestion_upload_cola (id_upload, id_modulo, id_submodulo, id_tipo_fichero, e_crear, f_crear) VALUES (@v, " & IdModulo & ", " & IdSubmodulo & ", " & IdTipo & ", " & Usuario & ", Now())", idUpload.ToString())
+        Return idUpload
+    End Function
+
+    Public Shared Function Valor(sql As String) As Object
+        Using cn = Conectar(), cmd As New MySqlCommand(sql, cn)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
     ' PDF de prueba con páginas en blanco; el título lo hace único, y con él su MD5.
-    Public Function NuevoPdf(nombre As String, paginas As Integer) As String
+    Public Function NuevoPdf(nombre As String, paginas As Integer, Optional subcarpeta As String = "") As String
         Dim doc As New PdfSharp.Pdf.PdfDocument()
         doc.Info.Title = nombre & " " & Guid.NewGuid().ToString()
         For i = 1 To paginas
             doc.AddPage()
         Next
-        Dim ruta = Path.Combine(Carpeta, nombre)
+        Directory.CreateDirectory(Path.Combine(Carpeta, subcarpeta))
+        Dim ruta = Path.Combine(Carpeta, subcarpeta, nombre)
         doc.Save(ruta)
         Return ruta
     End Function
@@ -159,12 +176,12 @@ Public Class PruebasSubida
     End Sub
 
     ' D6 hasta la carpeta de prueba: "Explorar Archivos", /, tmp, subida_...
-    Private Function AbrirCarpetaDePrueba() As ListBox
+    Private Function AbrirCarpetaDePrueba(Optional subcarpeta As String = Nothing) As ListBox
         Accion("bt_explorar_archivos")
         Dim panel = Grupo(frm.tlp_archivos, "gb_openfile_directory")
         Assert.Same(panel, frm.tlp_archivos.GetControlFromPosition(0, 1))
         Dim carpetas = Control_(Of ListBox)(panel, "LstCarpetas")
-        For Each parte In datos.Carpeta.Trim("/"c).Split("/"c)
+        For Each parte In If(subcarpeta Is Nothing, datos.Carpeta, Path.Combine(datos.Carpeta, subcarpeta)).Trim("/"c).Split("/"c)
             Elegir(carpetas, parte)
         Next
         Return Control_(Of ListBox)(panel, "LstArchivos")
@@ -216,5 +233,54 @@ Public Class PruebasSubida
         Assert.Empty(Dialogos.CerrandoMensajes(Sub() frm.datos_archivos(nuevo)))
         Assert.True(frm.existe_upload(repetido))
         Assert.False(frm.existe_upload(nuevo))
+    End Sub
+    ' D7: "Explorar ColaDoc" lista la cola pendiente de los códigos elegidos; al elegir uno se descarga por SFTP y se ve.
+    <Fact>
+    Public Sub D7_ExplorarCola_ListaYDescargaElPendiente()
+        Dim ruta = datos.NuevoPdf("d7.pdf", 1)
+        Dim idUpload = datos.EnCola(ruta)
+        Dim idCola = CInt(DatosSubida.Valor("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE id_upload = " & idUpload))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
+        Accion("bt_explorar_cola")
+        Dim lista = Control_(Of ListBox)(Grupo(frm.tlp_archivos, "gb_opencola"), "LstCola")
+        Assert.Contains(idCola & "<>d7", lista.Items.Cast(Of String))
+        Elegir(lista, idCola & "<>d7")
+        Dim visor = frm.pnl_visor.Controls.OfType(Of AxAcroPDFLib.AxAcroPDF).Single()
+        Assert.EndsWith(idUpload & ".pdf", visor.src)
+        Assert.Equal(DatosSubida.Md5(ruta), DatosSubida.Md5(visor.src))
+    End Sub
+
+    ' D9: un archivo nuevo va a uploads, a cola_pendientes por SFTP y a la cola; uno en cola se reasigna a otros códigos.
+    <Fact>
+    Public Sub D9_EnviarACola_SubeElNuevoYReasignaElEncolado()
+        Dim ruta = datos.NuevoPdf("d9.pdf", 1, "d9")
+        Clasificar()
+        Dim archivos = AbrirCarpetaDePrueba("d9")
+        Elegir(archivos, "d9.pdf")
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Accion("bt_enviar_a_cola")))
+        Dim subida = DatosSubida.Filas("SELECT * FROM uploads WHERE hash = '" & DatosSubida.Md5(ruta) & "'").Rows.Cast(Of DataRow).Single()
+        Assert.Equal("d9", subida("nombre_fichero"))
+        Assert.Equal(New FileInfo(ruta).Length, CLng(subida("tam_bytes")))
+        Using c = DatosSubida.Sftp()
+            Assert.True(c.Exists(DatosSubida.ColaPendientes & "/" & subida("id_upload") & ".pdf"))
+        End Using
+        Dim cola = DatosSubida.Filas("SELECT * FROM gestorDocumental_gestion_upload_cola WHERE id_upload = " & subida("id_upload")).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({datos.IdModulo, datos.IdSubmodulo, datos.IdTipo}, {cola("id_modulo"), cola("id_submodulo"), cola("id_tipo_fichero")}.Select(Function(v) CInt(v)).ToArray())
+        Assert.True(IsDBNull(cola("f_gestionar")))
+
+        ' Reasignación: la delegación elegida se añade a los códigos de la fila en cola.
+        Accion("bt_explorar_cola")
+        Dim lista = Control_(Of ListBox)(Grupo(frm.tlp_archivos, "gb_opencola"), "LstCola")
+        Elegir(lista, cola("id_colaupload") & "<>d9")
+        Pulsar(Control_(Of Button)(frm.tlp_modulos, "bt_delegacion"))
+        Control_(Of ComboBox)(frm.tlp_modulos, "cb_delegaciones").SelectedValue = datos.IdDelegacion
+        Dim mensajes = Dialogos.CerrandoMensajes(Sub() Accion("bt_enviar_a_cola"))
+        Assert.Equal({"Modificación realizada", "Proceso concluido"}, mensajes)
+        Dim filas = DatosSubida.Filas("SELECT * FROM gestorDocumental_gestion_upload_cola WHERE id_upload = " & subida("id_upload") & " ORDER BY id_colaupload").Rows.Cast(Of DataRow).ToList()
+        Assert.Equal(2, filas.Count)
+        Assert.False(IsDBNull(filas(0)("f_eliminar")))
+        Assert.True(IsDBNull(filas(1)("f_eliminar")))
+        Assert.Equal(datos.IdDelegacion, CInt(filas(1)("id_delegacion")))
+        Assert.Equal(datos.IdTipo, CInt(filas(1)("id_tipo_fichero")))
     End Sub
 End Class
