@@ -170,7 +170,7 @@ Siguiente:
 
         Dim id_gestordocumental_actual As Integer = consulta_string("SELECT id_gestordocumental FROM gestorDocumental_gestion_upload WHERE id_tipo_fichero = " & id_tipo_fichero, "id_gestordocumental")
         For Each item As DictionaryEntry In hsh
-            If Not IsNothing(item.Value) Then
+            If Not IsNothing(item.Value) AndAlso item.Value.ToString() <> "" Then
 
             Else
                 incompleto = False

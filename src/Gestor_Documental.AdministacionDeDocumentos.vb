@@ -233,7 +233,7 @@ Partial Public Class Gestor_Documental
         ElseIf origen = 2 Then
             Dim LstCola2 As New ListBox
             For Each c As Control In ObtenerControles(Of ListBox)(tlp_archivos)
-                If c.Name = "LstCola" Then
+                If c.Name = "Lstver_doc_archivados" Then
                     LstCola2 = CType(c, ListBox)
                 End If
             Next

@@ -80,6 +80,17 @@ Public Class DatosSubida
         Return idUpload
     End Function
 
+    ' Documento ya archivado: fila de uploads, fila de la tabla destino y archivo <id_upload>.pdf en la ruta destino.
+    Public Function Archivado(ruta As String, idDelegacion As Integer, numero As String) As Integer
+        Dim idUpload = Insertar("INSERT INTO uploads (nombre_fichero, extension, hash, id_tipo_fichero) VALUES (@v, 'pdf', '" & Md5(ruta) & "', " & IdTipo & ")", Path.GetFileNameWithoutExtension(ruta))
+        Using c = Sftp(), f = File.OpenRead(ruta)
+            If Not c.Exists(RutaDestino) Then c.CreateDirectory(RutaDestino)
+            c.UploadFile(f, RutaDestino & "/" & idUpload & ".pdf")
+        End Using
+        Insertar("INSERT INTO " & TablaDestino & " (id_upload, id_delegacion, num_documento) VALUES (" & idUpload & ", " & idDelegacion & ", @v)", numero)
+        Return idUpload
+    End Function
+
     Public Shared Function Valor(sql As String) As Object
         Using cn = Conectar(), cmd As New MySqlCommand(sql, cn)
             Return cmd.ExecuteScalar()
@@ -141,7 +152,7 @@ Public Class PruebasSubida
         Dialogos.Esperar(50)
     End Sub
 
-    ' D4: módulo -> submódulo -> tipo de fichero, y el tipo muestra sus campos y la rejilla.
+    ' D4: módulo -> submódulo -> tipo de fichero, y el tipo muestra sus campos y la dtg.
     Private Sub Clasificar()
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
@@ -282,5 +293,135 @@ Public Class PruebasSubida
         Assert.True(IsDBNull(filas(1)("f_eliminar")))
         Assert.Equal(datos.IdDelegacion, CInt(filas(1)("id_delegacion")))
         Assert.Equal(datos.IdTipo, CInt(filas(1)("id_tipo_fichero")))
+    End Sub
+    ' Elige la delegación de prueba en su cuadro (autocompletado "(id) nombre").
+    Private Sub EscribirDelegacion()
+        Caja("id_delegacion").Text = "DLG" & datos.Sello
+        Dialogos.Esperar(50)
+        Assert.Equal("(" & datos.IdDelegacion & ") DLG" & datos.Sello, Caja("id_delegacion").Text)
+    End Sub
+
+    Private Function Boton(campo As String) As Button
+        Return Control_(Of Button)(Grupo(frm.tlp_archivos, "gb_campo_requerido"), campo)
+    End Function
+
+    ' D8: "Ver Doc Archivados" lista lo archivado del tipo, filtrado por los campos marcados; al elegir uno se descarga y se ve.
+    <Fact>
+    Public Sub D8_VerArchivados_FiltraPorCampoMarcadoYDescarga()
+        Dim ruta = datos.NuevoPdf("d8.pdf", 1)
+        Dim idUpload = datos.Archivado(ruta, datos.IdDelegacion, "D8-1")
+        Dim otro = datos.Archivado(datos.NuevoPdf("d8_otro.pdf", 1), datos.IdDelegacion + 100000, "D8-2")
+        Clasificar()
+        EscribirDelegacion()
+        Pulsar(Boton("id_delegacion"), MouseButtons.Right)
+        Accion("bt_ver")
+        Dim lista = Control_(Of ListBox)(Grupo(frm.tlp_archivos, "gb_ver_doc_archivados"), "Lstver_doc_archivados")
+        Dim elemento = idUpload & "<> (" & datos.IdDelegacion & ") (D8-1) "
+        Dim elementos = lista.Items.Cast(Of Object).Select(Function(i) Convert.ToString(i)).ToList()
+        Assert.Contains(elemento, elementos)
+        Assert.DoesNotContain(elementos, Function(i) i.StartsWith(otro & "<>"))
+        Assert.Equal(elementos, Rejilla().Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("Archivo").Value)))
+        Elegir(lista, elemento)
+        Dim visor = frm.pnl_visor.Controls.OfType(Of AxAcroPDFLib.AxAcroPDF).Single()
+        Assert.EndsWith(idUpload & ".pdf", visor.src)
+        Assert.Equal(DatosSubida.Md5(ruta), DatosSubida.Md5(visor.src))
+    End Sub
+
+    Private Function Subida(ruta As String) As DataRow
+        Return DatosSubida.Filas("SELECT * FROM uploads WHERE hash = '" & DatosSubida.Md5(ruta) & "'").Rows.Cast(Of DataRow).Single()
+    End Function
+
+    Private Function EnServidor(carpeta As String, idUpload As Object) As Boolean
+        Using c = DatosSubida.Sftp()
+            Return c.Exists(carpeta & "/" & idUpload & ".pdf")
+        End Using
+    End Function
+
+    ' Comprueba que el documento está en la tabla destino y la ruta destino, con su fila de cola gestionada.
+    Private Sub AssertArchivado(idUpload As Object, numero As String)
+        Dim destino = DatosSubida.Filas("SELECT * FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & idUpload).Rows.Cast(Of DataRow).Single()
+        Assert.Equal(datos.IdDelegacion, CInt(destino("id_delegacion")))
+        Assert.Equal(numero, destino("num_documento"))
+        Assert.True(EnServidor(datos.RutaDestino, idUpload))
+        Assert.False(EnServidor(DatosSubida.ColaPendientes, idUpload))
+        Dim cola = DatosSubida.Filas("SELECT * FROM gestorDocumental_gestion_upload_cola WHERE f_eliminar IS NULL AND id_upload = " & idUpload).Rows.Cast(Of DataRow).Single()
+        Assert.False(IsDBNull(cola("f_gestionar")))
+        Assert.Equal(datos.IdTipo, CInt(DatosSubida.Valor("SELECT id_tipo_fichero FROM uploads WHERE id_upload = " & idUpload)))
+    End Sub
+
+    ' Comprueba que el documento espera en cola_pendientes, sin fila destino.
+    Private Sub AssertEnEspera(idUpload As Object)
+        Assert.Equal(0L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & idUpload)))
+        Assert.True(EnServidor(DatosSubida.ColaPendientes, idUpload))
+        Assert.True(IsDBNull(DatosSubida.Valor("SELECT f_gestionar FROM gestorDocumental_gestion_upload_cola WHERE f_eliminar IS NULL AND id_upload = " & idUpload)))
+    End Sub
+
+    ' D10 "Subir Documentos" con la rejilla de una carpeta: el completo se archiva, el incompleto espera en la
+    ' cola; al volver a subir, el ya gestionado pregunta antes de archivarse otra vez.
+    <Fact>
+    Public Sub D10_SubirDocumentos_CompletoAlDestinoIncompletoEspera()
+        Dim completo = datos.NuevoPdf("d10_completo.pdf", 1, "d10")
+        Dim incompleto = datos.NuevoPdf("d10_incompleto.pdf", 1, "d10")
+        Clasificar()
+        AbrirCarpetaDePrueba("d10")
+        Dim dtg = Rejilla()
+        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value) = "d10_completo.pdf")
+        dtg.ClearSelection()
+        fila.Selected = True
+        dtg.CurrentCell = fila.Cells(0)
+        fila.Selected = True
+        EscribirDelegacion()
+        Pulsar(Boton("id_delegacion"))
+        Caja("num_documento").Text = "D10-1"
+        Pulsar(Boton("num_documento"))
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(dtg.Parent, "Bt_subir"))))
+        AssertArchivado(Subida(completo)("id_upload"), "D10-1")
+        AssertEnEspera(Subida(incompleto)("id_upload"))
+
+        Dim mensajes = Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(dtg.Parent, "Bt_subir")))
+        Assert.Equal(2, mensajes.Count)
+        Assert.StartsWith("El documento d10_completo.pdfse encuentra gestionado", mensajes(0))
+        Assert.Equal(1L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(completo)("id_upload"))))
+    End Sub
+
+    ' D10 "Subir Documentos" con la rejilla de la cola: el pendiente completado pasa a la tabla y la ruta destino.
+    <Fact>
+    Public Sub D10_SubirDocumentosDesdeCola_ElCompletadoSeArchiva()
+        Dim idUpload = datos.EnCola(datos.NuevoPdf("d10_cola.pdf", 1))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
+        Accion("bt_explorar_cola")
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "tipos_ficheros"), datos.IdTipo.ToString()))
+        Dim dtg = Rejilla()
+        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value).EndsWith("<>d10_cola"))
+        dtg.ClearSelection()
+        dtg.CurrentCell = fila.Cells(0)
+        fila.Selected = True
+        EscribirDelegacion()
+        Pulsar(Boton("id_delegacion"))
+        Caja("num_documento").Text = "D10-C"
+        Pulsar(Boton("num_documento"))
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(dtg.Parent, "Bt_subir"))))
+        AssertArchivado(idUpload, "D10-C")
+    End Sub
+
+    ' D10 "añadir documento": el archivo elegido con sus campos completos se archiva; con un campo vacío espera en la cola.
+    <Fact>
+    Public Sub D10_AnadirDocumento_ArchivaElCompletoYDejaEsperarElIncompleto()
+        Dim completo = datos.NuevoPdf("d10_uno.pdf", 1, "d10_uno")
+        Dim incompleto = datos.NuevoPdf("d10_dos.pdf", 1, "d10_uno/dos")
+        Clasificar()
+        Dim archivos = AbrirCarpetaDePrueba("d10_uno")
+        EscribirDelegacion()
+        Caja("num_documento").Text = "D10-U"
+        Elegir(archivos, "d10_uno.pdf")
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertArchivado(Subida(completo)("id_upload"), "D10-U")
+        Caja("num_documento").Text = ""
+        Accion("bt_explorar_archivos")
+        Elegir(Control_(Of ListBox)(frm.tlp_archivos, "LstCarpetas"), "dos")
+        Elegir(Control_(Of ListBox)(frm.tlp_archivos, "LstArchivos"), "d10_dos.pdf")
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertEnEspera(Subida(incompleto)("id_upload"))
     End Sub
 End Class
