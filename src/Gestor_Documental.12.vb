@@ -232,6 +232,7 @@ Partial Public Class Gestor_Documental
             Dim nombre As String = "SELECT tam_bytes, hash FROM uploads WHERE tam_bytes IS NULL OR hash IS NULL "
             If archivo.Name.Split(".")(0) <> "" Then
                 Dim carpeta_descarga As String = "C:\Gestor_Documental\Descargas\"
+                Crear_directorio(carpeta_descarga)
 
                 Dim estwr As System.IO.FileStream = File.OpenWrite(Path.Combine(carpeta_descarga, archivo.Name))
                 sftp.DownloadFile(archivo.FullName, estwr)

@@ -424,4 +424,52 @@ Public Class PruebasSubida
         Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
         AssertEnEspera(Subida(incompleto)("id_upload"))
     End Sub
+    ' D12: la pestaña de hash (usuario 5647) escribe en uploads el MD5 de cada archivo de una carpeta del servidor.
+    <Fact>
+    Public Sub D12_Hash_EscribeElMd5DeCadaArchivoDeLaCarpeta()
+        Dim carpeta = "hash_" & datos.Sello
+        Dim rutas = {datos.NuevoPdf("d12_a.pdf", 1), datos.NuevoPdf("d12_b.pdf", 2)}
+        Dim ids As New List(Of Integer)
+        Using c = DatosSubida.Sftp()
+            c.CreateDirectory("/var/www/html/portalSolvirel/uploads/" & carpeta)
+            For Each ruta In rutas
+                Dim id = DatosSubida.Insertar("INSERT INTO uploads (nombre_fichero, extension) VALUES (@v, 'pdf')", Path.GetFileNameWithoutExtension(ruta))
+                Using f = File.OpenRead(ruta)
+                    c.UploadFile(f, "/var/www/html/portalSolvirel/uploads/" & carpeta & "/" & id & ".pdf")
+                End Using
+                ids.Add(id)
+            Next
+        End Using
+        Directory.CreateDirectory(datos.Carpeta & "/d12")
+        Directory.SetCurrentDirectory(datos.Carpeta & "/d12")
+        frm.TextBox1.Text = carpeta
+        Pulsar(frm.Button1)
+        For i = 0 To 1
+            Assert.Equal(DatosSubida.Md5(rutas(i)), DatosSubida.Valor("SELECT hash FROM uploads WHERE id_upload = " & ids(i)))
+        Next
+    End Sub
+    ' Regla de D10: un documento está completo cuando cada campo requerido tiene valor; uno sin valor o vacío lo deja en espera.
+    <Fact>
+    Public Sub Completitud_CadaCampoRequeridoNecesitaValor()
+        Dim campos = Function(delegacion As Object, numero As Object) New Hashtable From {{"id_delegacion", delegacion}, {"num_documento", numero}}
+        Assert.True(frm.archivo_completo_para_archivar_por_tipo_fichero(campos("3", "N-1"), datos.IdTipo))
+        Assert.False(frm.archivo_completo_para_archivar_por_tipo_fichero(campos("3", Nothing), datos.IdTipo))
+        Assert.False(frm.archivo_completo_para_archivar_por_tipo_fichero(campos("", "N-1"), datos.IdTipo))
+    End Sub
+
+    ' Consultas de la cola: pendiente (ni gestionada ni eliminada), gestionada, y eliminada (reasignada).
+    <Fact>
+    Public Sub Cola_PendienteGestionadaYEliminada()
+        Dim pendiente = datos.EnCola(datos.NuevoPdf("cola_pendiente.pdf", 1))
+        Dim gestionado = datos.EnCola(datos.NuevoPdf("cola_gestionado.pdf", 1))
+        Dim eliminado = datos.EnCola(datos.NuevoPdf("cola_eliminado.pdf", 1))
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_cola SET f_gestionar = Now() WHERE id_upload = " & gestionado)
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_cola SET f_eliminar = Now() WHERE id_upload = " & eliminado)
+        Dim idCola = CInt(DatosSubida.Valor("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE id_upload = " & pendiente))
+        Assert.Equal({True, False, False}, {pendiente, gestionado, eliminado}.Select(Function(id) frm.existe_cola(id)).ToArray())
+        Assert.Equal({False, True, False}, {pendiente, gestionado, eliminado}.Select(Function(id) frm.doc_gestionado(id)).ToArray())
+        Assert.Equal(pendiente.ToString(), frm.consulta_string(frm.consulta_id_upload_en_cola(idCola), "id_upload"))
+        Assert.Equal(idCola.ToString(), frm.consulta_string(frm.consulta_id_colaupload_en_cola(pendiente), "id_colaupload"))
+        Assert.Equal("", frm.consulta_string(frm.consulta_id_colaupload_en_cola(gestionado), "id_colaupload"))
+    End Sub
 End Class
