@@ -378,7 +378,7 @@ Partial Public Class DividirPdf
                     ' source is reopened for each output row.
                     pdforigen = PdfSharp.Pdf.IO.PdfReader.Open(ruta_origen, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
 
-                    Dim ruta_archivo_crear As String = IO.Path.Combine(ruta_destino & "\" & archivo_destino & ".pdf")
+                    Dim ruta_archivo_crear As String = IO.Path.Combine(ruta_destino, archivo_destino & ".pdf")
 
                     For x2 = 0 To paginas_fila.ToString.Split(",").Count - 1
 
@@ -588,7 +588,7 @@ Partial Public Class DividirPdf
                     pdforigen.AddPage(pdf_miniaturas.Pages(x))
 
                     Dim nombre As String = x
-                    Dim ruta_archivo_crear As String = IO.Path.Combine(carpeta_destino & "\" & nombre & ".pdf")
+                    Dim ruta_archivo_crear As String = IO.Path.Combine(carpeta_destino, nombre & ".pdf")
                     pdforigen.Save(ruta_archivo_crear)
 
 

@@ -9,8 +9,7 @@ Imports PdfSharp.Pdf.IO
 ' Pestaña "Dividir pdf" (D11): se abre como la abre el programa, con el botón "Dividir pdf" de las Acciones
 ' del formulario de subida, sobre PDF creados aquí. Cada página de prueba tiene un ancho distinto
 ' (100 + número de página) para reconocerla en los ficheros creados.
-' Las pruebas con formularios no corren a la vez: varios hilos de formularios de Mono se estorban.
-<Collection("Formularios")>
+<Collection("DividirPdf")>
 Public Class PruebasDividirPdf
     Implements IDisposable
 
@@ -193,7 +192,7 @@ Public Class PruebasDividirPdf
 End Class
 
 ' Reglas de la lista de páginas de la vista previa, sin base de datos ni ficheros.
-<Collection("Formularios")>
+<Collection("DividirPdf")>
 Public Class PruebasDividirPdfPaginas
     ' Reglas de la vista previa: las páginas repetidas al inicio y al final salen de las páginas propias y
     ' rodean cada fichero; "Cada X hojas" recorre las páginas que quedan; "/" separa ficheros.
@@ -239,4 +238,9 @@ Public Class PruebasDividirPdfPaginas
             Assert.Empty(PruebasDividirPdf.Filas(div))
         End Using
     End Sub
+End Class
+
+' Estas pruebas corren solas, sin otras clases a la vez: formularios en varios hilos de Mono se estorban.
+<CollectionDefinition("DividirPdf", DisableParallelization:=True)>
+Public Class ColeccionDividirPdf
 End Class
