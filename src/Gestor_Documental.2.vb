@@ -99,7 +99,7 @@ Partial Public Class Gestor_Documental
         End If
     End Sub
 
-    Private Sub Seleccionar_boton(sender As Button, e As MouseEventArgs)
+    Private Sub Seleccionar_boton(sender As Button, e As EventArgs)
         Dim cliked_button As Button = sender
         ' Read before the loop, because the loop resets every sibling button to Tag 0, the sender
         ' included.

@@ -144,11 +144,10 @@ Public Class PruebasSubida
         Return Control_(Of DataGridView)(frm.tlp_archivos, "dtg_multiple")
     End Function
 
-    ' Pulsa un botón con el ratón (MouseUp y Click con MouseEventArgs, como un clic real).
-    Private Sub Pulsar(c As Control, Optional boton As MouseButtons = MouseButtons.Left)
-        Dim args As New MouseEventArgs(boton, 1, 5, 5, 0)
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
-        If boton = MouseButtons.Left Then GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
+    ' Pulsa un botón como el ratón bajo Mono: MouseUp con MouseEventArgs y, con el izquierdo, Click con EventArgs.
+    Private Sub Pulsar(c As Button, Optional boton As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(boton, 1, 5, 5, 0)})
+        If boton = MouseButtons.Left Then c.PerformClick()
         Dialogos.Esperar(50)
     End Sub
 
@@ -442,6 +441,7 @@ Public Class PruebasSubida
         End Using
         Directory.CreateDirectory(datos.Carpeta & "/d12")
         Directory.SetCurrentDirectory(datos.Carpeta & "/d12")
+        frm.tc_subir_documentacion.SelectedTab = frm.TabPage1
         frm.TextBox1.Text = carpeta
         Pulsar(frm.Button1)
         For i = 0 To 1
