@@ -232,9 +232,6 @@ Partial Public Class Gestor_Documental
 
     Private Sub Gestion_documentacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' DoWork runs on a thread-pool thread while the rest of Load carries on.
-        Me.Cargar_empleados_worker.RunWorkerAsync()
-
         ' Obtener delegacion
         delegacion_auth_id = consulta_string("WITH d as (SELECT d.id_delegacion, d.delegacion FROM delegaciones as d), 
 cc as (SELECT hc.cod_empleado, ccc.id_delegacion FROM historico_contratos as hc LEFT JOIN centros_cotizacion as cc on cc.id_centro_cotizacion=hc.id_centro_cotizacion LEFT JOIN cuentas_cotizacion as ccc on ccc.id_cuenta_cotizacion=cc.id_cuenta_cotizacion WHERE hc.f_alta = (SELECT MAX(hc2.f_alta) As fecha FROM historico_contratos AS hc2 WHERE hc2.cod_empleado = hc.cod_empleado))
@@ -256,6 +253,9 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
         Dim grupo_empleados As New GroupBox
         grupo_empleados = Gb_empleados("gb_empleados", "Seleccionar empleado")
         Me.tlp_modulos.Controls.Add(grupo_empleados, 0, 0)
+        ' DoWork runs on a thread-pool thread while the rest of Load carries on; it hooks the
+        ' autocomplete to the txt_nombre and lbx_nombre of the group just added.
+        Me.Cargar_empleados_worker.RunWorkerAsync()
 
         'Delegaciones
         Dim grupo_delegaciones As New GroupBox

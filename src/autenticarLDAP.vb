@@ -25,7 +25,7 @@ Public Class autenticarLDAP
         Dim username As String = "uid=" & EscaparValorDN(uid) & ",ou=people," & dc
         Dim auth As New DirectoryEntry("LDAP://" & dominio, username, contrasena, AuthenticationTypes.None)
         Try
-            Dim obj = auth.NativeObject
+            auth.RefreshCache()
             validado = True
             lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email LIKE '" & MySqlConnector.MySqlHelper.EscapeString(uid & "@" & dominio_real) & "'")
             While lect.Read
