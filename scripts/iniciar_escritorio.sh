@@ -38,9 +38,13 @@ slapd slapd/move_old_database boolean true
 EOF
     dpkg-reconfigure -f noninteractive slapd >/tmp/escritorio_slapd_config.log 2>&1
 fi
-if ! ldapsearch -x -H "$LDAP_URI" -b "" -s base >/dev/null 2>&1; then
-    [ -f /var/run/slapd/slapd.pid ] && kill "$(cat /var/run/slapd/slapd.pid)" 2>/dev/null || true
+# Un slapd que no sea el de 127.0.0.1 (p. ej. el que arranca el paquete en todas las interfaces) se para.
+pid_slapd=$(cat /var/run/slapd/slapd.pid 2>/dev/null || true)
+if [ -n "$pid_slapd" ] && ! tr '\0' ' ' < /proc/$pid_slapd/cmdline 2>/dev/null | grep -q "$LDAP_URI/"; then
+    kill "$pid_slapd" 2>/dev/null || true
     sleep 1
+fi
+if ! ldapsearch -x -H "$LDAP_URI" -b "" -s base >/dev/null 2>&1; then
     mkdir -p /var/run/slapd && chown openldap:openldap /var/run/slapd
     slapd -h "$LDAP_URI/" -u openldap -g openldap -F /etc/ldap/slapd.d
     for i in $(seq 30); do ldapsearch -x -H "$LDAP_URI" -b "" -s base >/dev/null 2>&1 && break; sleep 1; done
