@@ -151,7 +151,9 @@ Public Class PruebasAcceso
         ' Delegación propia y una empresa 1 con un centro, para que los empleados salgan en la lista.
         Dim id_delegacion As Long
         Dim delegacion = NuevaDelegacion(id_delegacion)
-        Ejecutar("INSERT IGNORE INTO empresas (id_empresa, cod_empresa, empresa) VALUES (1, 1, 'Empresa')")
+        If Ejecutar("SELECT COUNT(*) FROM empresas WHERE id_empresa = 1") = 0 Then
+            Insertar("empresas", "id_empresa, cod_empresa, empresa", "id_empresa", 1, 1, "Empresa " & marca)
+        End If
         Ejecutar("UPDATE empresas SET cod_empresa = 1 WHERE id_empresa = 1 AND cod_empresa IS NULL")
         Dim cod_empresa = Ejecutar("SELECT cod_empresa FROM empresas WHERE id_empresa = 1")
         Dim centro = Insertar("centros_trabajo", "centro_trabajo, cod_empresa", "id_centro_trabajo", "Centro " & marca, cod_empresa)
