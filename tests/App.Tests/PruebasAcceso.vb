@@ -67,11 +67,11 @@ Public Class PruebasAcceso
         Next
         ' Consume lo que el cierre deja en la cola (el WM_QUIT de Application.ExitThread).
         Dialogos.Esperar(300)
-        For Each orden_sql In Enumerable.Reverse(borrar)
-            Ejecutar(orden_sql)
-        Next
         For Each uid In uids
             Ldap("ldapdelete", "uid=" & uid & ",ou=people,dc=empresa,dc=example" & vbLf)
+        Next
+        For Each orden_sql In Enumerable.Reverse(borrar)
+            Ejecutar(orden_sql)
         Next
     End Sub
 
