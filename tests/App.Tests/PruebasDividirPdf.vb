@@ -128,15 +128,25 @@ Public Class PruebasDividirPdf
         Return frm.tp_dividir_pdf.Controls.OfType(Of DividirPdf)().Single(Function(d) d.Visible)
     End Function
 
-    ' Contesta el diálogo de abrir fichero (el de Mono) con la ruta dada mientras corre la acción.
+    ' Contesta el diálogo de abrir fichero de Mono con la ruta dada mientras corre la acción: espera a que
+    ' el diálogo lea su carpeta, cierra los avisos que abra y, si en 20 s no se ha cerrado, lo cancela.
     Private Shared Sub ElegirFichero(ruta As String, accion As Action)
-        Dim reloj As New Timer With {.Interval = 100}
+        Dim abierto As DateTime = DateTime.MaxValue
+        Dim reloj As New Timer With {.Interval = 500}
         AddHandler reloj.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.GetType().Name = "DialogForm" Then
-                                           reloj.Stop()
-                                           f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
-                                           CType(f.AcceptButton, Button).PerformClick()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           f.Close()
+                                       ElseIf f.GetType().Name = "DialogForm" Then
+                                           If abierto = DateTime.MaxValue Then abierto = DateTime.Now
+                                           Dim segundos = (DateTime.Now - abierto).TotalSeconds
+                                           If segundos > 20 Then
+                                               f.Close()
+                                           ElseIf segundos >= 1 Then
+                                               f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
+                                               Dim abrir = CType(f.AcceptButton, Button)
+                                               f.BeginInvoke(New MethodInvoker(Sub() abrir.PerformClick()))
+                                           End If
                                        End If
                                    Next
                                End Sub
