@@ -114,6 +114,7 @@ Public Class PruebasAcceso
         acceso.password.Text = "x"
         Dim mensajes = Dialogos.CerrandoMensajes(Sub() acceso.btn_autenticar.PerformClick())
         Assert.Equal({"Error de autenticación, compruebe que todos los campos estan rellenos."}, mensajes)
+        Assert.Empty(Nuevos(Of Gestor_Documental)())
 
         ' Clave equivocada: el directorio rechaza el bind.
         acceso.email.Text = uid & "@empresa.example"
