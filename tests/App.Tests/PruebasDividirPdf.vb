@@ -94,6 +94,7 @@ Public Class PruebasDividirPdf
         Try
             Using frm As New Gestor_Documental()
                 Dim div = AbrirPestana(frm)
+                ' "Dividir desde cola de documentos" está desactivado en el diseñador: se marca por código.
                 div.rb_coladoc.Checked = True
 
                 div.bt_modulo.PerformClick()
