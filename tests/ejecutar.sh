@@ -4,6 +4,9 @@
 # pruebas de formularios, una pantalla (xvfb-run -a bash tests/ejecutar.sh).
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+for datos in tests/*/datos_prueba.sql; do
+    [ -f "$datos" ] && mysql -uroot --default-character-set=utf8mb4 < "$datos"
+done
 pasadas=0; fallidas=0; estado=0
 for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
     [ -f "$proyecto" ] || continue
