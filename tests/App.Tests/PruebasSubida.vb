@@ -8,6 +8,7 @@ Imports Renci.SshNet
 ' fichero nuevos, con su ruta de destino en el servidor SFTP, su tabla destino y dos campos
 ' requeridos (id_delegacion, principal, buscado en delegaciones; num_documento, texto libre).
 Public Class DatosSubida
+    Implements IDisposable
     Public Const Usuario As String = "5647"
     Public ReadOnly Sello As String = DateTime.Now.ToString("MMddHHmmssfff")
     Public ReadOnly IdModulo, IdSubmodulo, IdTipo, IdDelegacion, IdGestor As Integer
@@ -27,10 +28,18 @@ Public Class DatosSubida
         IdSubmodulo = Insertar("INSERT INTO submodulos (id_modulo, submodulo) VALUES (" & IdModulo & ", @v)", "Submódulo " & Sello)
         IdTipo = Insertar("INSERT INTO tipos_ficheros (id_submodulo, tipo_fichero) VALUES (" & IdSubmodulo & ", @v)", "Tipo " & Sello)
         Dim idRuta = Insertar("INSERT INTO rutas (ruta) VALUES (@v)", RutaDestino)
+        Using c = Sftp()
+            c.CreateDirectory(RutaDestino)
+        End Using
         IdGestor = Insertar("INSERT INTO gestorDocumental_gestion_upload (id_tipo_fichero, documento, tabla_upload, id_ruta) VALUES (" & IdTipo & ", @v, '" & TablaDestino & "', " & idRuta & ")", "Documento " & Sello)
         Ejecutar("INSERT INTO gestorDocumental_gestion_upload_campos (id_gestordocumental, cod_campo, nombre_button, tabla_origen_campo, campo_id_tabla, campo_visible_tabla, tipo_campo, setcolumnspan, is_enable, is_principal, is_visible_campo_requerido) VALUES " &
                  "(" & IdGestor & ", 'id_delegacion', 'Delegación', 'delegaciones', 'id_delegacion', 'delegacion', 2, 3, 1, '1', '1'), " &
                  "(" & IdGestor & ", 'num_documento', 'Nº documento', NULL, NULL, NULL, 2, 3, 1, '0', '1')")
+    End Sub
+
+    ' Al terminar se quitan el módulo, el submódulo y el tipo, para que no se acumulen botones entre ejecuciones.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ejecutar("DELETE FROM tipos_ficheros WHERE id_tipo_fichero = " & IdTipo & "; DELETE FROM submodulos WHERE id_submodulo = " & IdSubmodulo & "; DELETE FROM modulos WHERE id_modulo = " & IdModulo)
     End Sub
 
     Public Shared Function Conectar() As MySqlConnection
@@ -84,7 +93,6 @@ Public Class DatosSubida
     Public Function Archivado(ruta As String, idDelegacion As Integer, numero As String) As Integer
         Dim idUpload = Insertar("INSERT INTO uploads (nombre_fichero, extension, hash, id_tipo_fichero) VALUES (@v, 'pdf', '" & Md5(ruta) & "', " & IdTipo & ")", Path.GetFileNameWithoutExtension(ruta))
         Using c = Sftp(), f = File.OpenRead(ruta)
-            If Not c.Exists(RutaDestino) Then c.CreateDirectory(RutaDestino)
             c.UploadFile(f, RutaDestino & "/" & idUpload & ".pdf")
         End Using
         Insertar("INSERT INTO " & TablaDestino & " (id_upload, id_delegacion, num_documento) VALUES (" & idUpload & ", " & idDelegacion & ", @v)", numero)
@@ -111,6 +119,8 @@ Public Class DatosSubida
     End Function
 End Class
 
+' Los formularios comparten el directorio actual y My.Settings del proceso: estas pruebas no corren en paralelo con otras.
+<Collection("Subida")>
 Public Class PruebasSubida
     Implements IClassFixture(Of DatosSubida), IDisposable
 
@@ -404,6 +414,27 @@ Public Class PruebasSubida
         AssertArchivado(idUpload, "D10-C")
     End Sub
 
+    ' D10 "añadir documento" con la cola abierta: el pendiente completado se archiva.
+    <Fact>
+    Public Sub D10_AnadirDocumentoDesdeCola_ElCompletadoSeArchiva()
+        Dim idUpload = datos.EnCola(datos.NuevoPdf("d10_cola_uno.pdf", 1))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
+        Accion("bt_explorar_cola")
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "tipos_ficheros"), datos.IdTipo.ToString()))
+        Dim dtg = Rejilla()
+        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value).EndsWith("<>d10_cola_uno"))
+        dtg.ClearSelection()
+        dtg.CurrentCell = fila.Cells(0)
+        fila.Selected = True
+        EscribirDelegacion()
+        Pulsar(Boton("id_delegacion"))
+        Caja("num_documento").Text = "D10-CU"
+        Pulsar(Boton("num_documento"))
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertArchivado(idUpload, "D10-CU")
+    End Sub
+
     ' D10 "añadir documento": el archivo elegido con sus campos completos se archiva; con un campo vacío espera en la cola.
     <Fact>
     Public Sub D10_AnadirDocumento_ArchivaElCompletoYDejaEsperarElIncompleto()
@@ -472,4 +503,8 @@ Public Class PruebasSubida
         Assert.Equal(idCola.ToString(), frm.consulta_string(frm.consulta_id_colaupload_en_cola(pendiente), "id_colaupload"))
         Assert.Equal("", frm.consulta_string(frm.consulta_id_colaupload_en_cola(gestionado), "id_colaupload"))
     End Sub
+End Class
+
+<CollectionDefinition("Subida", DisableParallelization:=True)>
+Public Class ColeccionSubida
 End Class
