@@ -150,7 +150,7 @@ Partial Public Class Gestor_Documental
     ''' <summary>
     ''' Builds a grid with an "Archivo" column plus one column per required field of the selected
     ''' document type, and one row per file or queue item according to origen (1 = current folder, 0
-    ''' and 2 = LstCola).
+    ''' = LstCola, 2 = Lstver_doc_archivados).
     ''' </summary>
     Function llenar_dtg_multiple(origen As String) As DataGridView
         Dim dtg_multiple As New DataGridView
