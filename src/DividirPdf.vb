@@ -719,7 +719,9 @@ Partial Public Class DividirPdf
 
 
     Private Sub bt_archivo_miniaturas_Click(sender As Object, e As EventArgs) Handles bt_archivo_miniaturas.Click
-
+        ' En miniaturas hace de "Preseleccionar": las casillas llevan la lista de páginas elegidas.
+        rb_seleccionar_paginas.Checked = True
+        resultado_instantaneo(tb_seleccionar_paginas.Text)
     End Sub
 
     Private Sub lbx_resultado_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbx_resultado.SelectedIndexChanged

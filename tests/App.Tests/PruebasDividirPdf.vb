@@ -56,29 +56,36 @@ Public Class PruebasDividirPdf
         End Using
     End Sub
 
+    ' Miniaturas: las casillas de cada página rellenan las del formulario visible, "Archivo Miniaturas" hace la
+    ' vista previa de las páginas elegidas y "Ejecutar proceso" crea el fichero.
     <Fact>
-    Public Sub Miniaturas_UnaPorPaginaYSusBotonesRellenanLasCasillasDelFormularioVisible()
-        Dim origen = CrearPdf(5)
+    Public Sub Miniaturas_LasPaginasElegidasEnLasCasillasFormanElFichero()
+        Dim origen = CrearPdf(7)
+        Dim destino = CarpetaTemporal()
         Using frm As New Gestor_Documental()
             Dim div = AbrirPestana(frm)
             ElegirFichero(origen, Sub() div.bt_fichereo_origen.PerformClick())
-            div.tb_carpeta_destino.Text = CarpetaTemporal()
+            div.tb_carpeta_destino.Text = destino
+            div.tb_nombre_nuevo.Text = "parte"
             div.bt_miniaturas.PerformClick()
             Dialogos.Esperar(300)
 
             Dim miniaturas = div.ObtenerControles(Of panel_miniaturas)(div.spc_dividirpdf.Panel2)
-            Assert.Equal({1, 2, 3, 4, 5}, miniaturas.Select(Function(m) CInt(m.Tag)))
+            Assert.Equal({1, 2, 3, 4, 5, 6, 7}, miniaturas.Select(Function(m) CInt(m.Tag)))
             Assert.NotNull(miniaturas(0).pb_pagina_pdf.Image)
             Assert.NotNull(miniaturas(0).bt_desbloquear.BackgroundImage)
 
+            miniaturas(1).bt_ok.PerformClick()
             miniaturas(2).bt_ok.PerformClick()
-            miniaturas(3).bt_ok.PerformClick()
             miniaturas(0).bt_reptir_inicio.PerformClick()
-            miniaturas(4).bt_reptir_final.PerformClick()
-            Assert.Equal("3, 4", div.tb_seleccionar_paginas.Text)
-            Assert.Equal("1", div.tb_repetir_paginas_inicio.Text)
-            Assert.Equal("5", div.tb_repetir_paginas_final.Text)
+            miniaturas(6).bt_reptir_final.PerformClick()
+            Assert.Equal({"2, 3", "1", "7"}, {div.tb_seleccionar_paginas.Text, div.tb_repetir_paginas_inicio.Text, div.tb_repetir_paginas_final.Text})
             Assert.True(div.ck_repetir_inicio.Checked AndAlso div.ck_repetir_final.Checked)
+
+            div.bt_archivo_miniaturas.PerformClick()
+            Assert.Equal({"parte1|1, 2, 3, 7|4"}, Filas(div))
+            Assert.Equal({"ficheros creados"}, Dialogos.CerrandoMensajes(Sub() div.bt_ejecutar_proceso.PerformClick()))
+            Assert.Equal({1, 2, 3, 7}, PaginasDe(Path.Combine(destino, "parte1.pdf")))
             frm.Hide()
         End Using
     End Sub
