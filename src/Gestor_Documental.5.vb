@@ -305,6 +305,7 @@ Partial Public Class Gestor_Documental
             Dim sql As String = "SELECT " & campo_id & " as id, CONCAT('(', " & campo_id & ", ') ', " & campo_cod & ") as cod FROM " & tabla
             dt = consulta_datatable(sql)
             cb = cuadro_herramienta
+            cargar_combobox(cb, dt, "cod", "id")
             ' The SELECT is kept in Tag so cb_autobusqueda can reuse it with a HAVING filter.
             cb.Tag = sql
             cuadro_herramienta = cb

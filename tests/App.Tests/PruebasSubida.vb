@@ -227,6 +227,32 @@ Public Class PruebasSubida
         Assert.Equal(0, CInt(boton.Tag))
     End Sub
 
+    ' D5 con un campo de tipo_campo 1: la lista muestra "(id) delegación", el botón copia el id elegido a la
+    ' rejilla y "añadir documento" lo guarda en la tabla destino.
+    <Fact>
+    Public Sub D5_CampoDeLista_CopiaYArchivaElIdElegido()
+        Dim otra = DatosSubida.Insertar("INSERT INTO delegaciones (delegacion) VALUES (@v)", "LISTA" & datos.Sello)
+        Dim ruta = datos.NuevoPdf("d5_lista.pdf", 1, "d5_lista")
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET tipo_campo = 1 WHERE cod_campo = 'id_delegacion' AND id_gestordocumental = " & datos.IdGestor)
+        Try
+            Clasificar()
+            Dim archivos = AbrirCarpetaDePrueba("d5_lista")
+            Dim lista = CType(Caja("id_delegacion"), ComboBox)
+            Dim primera = lista.FindStringExact("(" & datos.IdDelegacion & ") DLG" & datos.Sello)
+            Dim segunda = lista.FindStringExact("(" & otra & ") LISTA" & datos.Sello)
+            Assert.True(primera >= 0 AndAlso segunda >= 0)
+            lista.SelectedIndex = segunda
+            Elegir(archivos, "d5_lista.pdf")
+            Pulsar(Boton("id_delegacion"))
+            Assert.Equal(otra.ToString(), CStr(Rejilla().Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value) = "d5_lista.pdf").Cells("id_delegacion").Value))
+            Caja("num_documento").Text = "D5-L"
+            Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+            Assert.Equal(otra, CInt(DatosSubida.Valor("SELECT id_delegacion FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(ruta)("id_upload"))))
+        Finally
+            DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET tipo_campo = 2 WHERE cod_campo = 'id_delegacion' AND id_gestordocumental = " & datos.IdGestor)
+        End Try
+    End Sub
+
     ' D6: carpetas y archivos; al elegir uno, páginas, tamaño, MD5 y vista previa en el visor.
     <Fact>
     Public Sub D6_ExplorarArchivos_DatosDelArchivoYVistaPrevia()
