@@ -420,44 +420,37 @@ Public Class PruebasSubida
         Assert.Equal(1L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(completo)("id_upload"))))
     End Sub
 
-    ' D10 "Subir Documentos" con la rejilla de la cola: el pendiente completado pasa a la tabla y la ruta destino.
-    <Fact>
-    Public Sub D10_SubirDocumentosDesdeCola_ElCompletadoSeArchiva()
-        Dim idUpload = datos.EnCola(datos.NuevoPdf("d10_cola.pdf", 1))
+    ' Un pendiente nuevo en la cola, elegido en su rejilla con sus campos completos; devuelve su id_upload.
+    Private Function PendienteCompletado(nombre As String, numero As String) As Integer
+        Dim idUpload = datos.EnCola(datos.NuevoPdf(nombre & ".pdf", 1))
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
         Accion("bt_explorar_cola")
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "tipos_ficheros"), datos.IdTipo.ToString()))
         Dim dtg = Rejilla()
-        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value).EndsWith("<>d10_cola"))
+        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value).EndsWith("<>" & nombre))
         dtg.ClearSelection()
         dtg.CurrentCell = fila.Cells(0)
         fila.Selected = True
         EscribirDelegacion()
         Pulsar(Boton("id_delegacion"))
-        Caja("num_documento").Text = "D10-C"
+        Caja("num_documento").Text = numero
         Pulsar(Boton("num_documento"))
-        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(dtg.Parent, "Bt_subir"))))
+        Return idUpload
+    End Function
+
+    ' D10 "Subir Documentos" con la rejilla de la cola: el pendiente completado pasa a la tabla y la ruta destino.
+    <Fact>
+    Public Sub D10_SubirDocumentosDesdeCola_ElCompletadoSeArchiva()
+        Dim idUpload = PendienteCompletado("d10_cola", "D10-C")
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
         AssertArchivado(idUpload, "D10-C")
     End Sub
 
     ' D10 "añadir documento" con la cola abierta: el pendiente completado se archiva.
     <Fact>
     Public Sub D10_AnadirDocumentoDesdeCola_ElCompletadoSeArchiva()
-        Dim idUpload = datos.EnCola(datos.NuevoPdf("d10_cola_uno.pdf", 1))
-        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
-        Accion("bt_explorar_cola")
-        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "submodulos"), datos.IdSubmodulo.ToString()))
-        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "tipos_ficheros"), datos.IdTipo.ToString()))
-        Dim dtg = Rejilla()
-        Dim fila = dtg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Archivo").Value).EndsWith("<>d10_cola_uno"))
-        dtg.ClearSelection()
-        dtg.CurrentCell = fila.Cells(0)
-        fila.Selected = True
-        EscribirDelegacion()
-        Pulsar(Boton("id_delegacion"))
-        Caja("num_documento").Text = "D10-CU"
-        Pulsar(Boton("num_documento"))
+        Dim idUpload = PendienteCompletado("d10_cola_uno", "D10-CU")
         Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
         AssertArchivado(idUpload, "D10-CU")
     End Sub
