@@ -13,6 +13,7 @@ Public Class autenticarLDAP
         If email.Contains("@") Then
             Dim array_email() As String = Split(email, "@")
             Dim dominio_email() As String = Split(array_email(1), ".") 'quitar extension
+            If dominio_email.Length < 2 Then Return False
             dc = "dc=" & EscaparValorDN(dominio_email(0)) & "," & "dc=" & EscaparValorDN(dominio_email(1))
             uid = (array_email(0))
             dominio_real = dominio_email(0) & "." & dominio_email(1)
@@ -31,10 +32,12 @@ Public Class autenticarLDAP
             While lect.Read
                 id_empleado_auth = CInt(Long.Parse(CStr(lect("cod_empleado"))))
             End While
-            lect.Close()
-            cnx.cerrarConexion()
         Catch ex As Exception
             Return False
+        Finally
+            If lect IsNot Nothing Then lect.Close()
+            cnx.cerrarConexion()
+            auth.Dispose()
         End Try
         Return True
     End Function

@@ -124,7 +124,15 @@ Public Class PruebasAcceso
         Assert.Equal("", acceso.password.Text)
         Assert.Empty(Nuevos(Of Gestor_Documental)())
 
+        ' Dominio del correo sin punto: el mismo mensaje.
+        acceso.email.Text = uid & "@empresa"
+        acceso.password.Text = "clave" & marca
+        mensajes = Dialogos.CerrandoMensajes(Sub() acceso.btn_autenticar.PerformClick())
+        Assert.Equal({"Error de autenticación, compruebe los datos."}, mensajes)
+        Assert.Empty(Nuevos(Of Gestor_Documental)())
+
         ' Clave buena.
+        acceso.email.Text = uid & "@empresa.example"
         acceso.password.Text = "clave" & marca
         mensajes = Dialogos.CerrandoMensajes(Sub()
                                                   acceso.btn_autenticar.PerformClick()
