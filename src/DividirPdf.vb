@@ -72,7 +72,7 @@ Partial Public Class DividirPdf
                 ' which branch runs.
                 If rb_selected.Text.Contains("X") Then
                     ' es radiobutton de cada X
-                    If IsNumeric(tb_seleccionar_paginas.Text) Then
+                    If IsNumeric(tb_seleccionar_paginas.Text) AndAlso Integer.Parse(tb_seleccionar_paginas.Text) > 0 Then
 
                         Dim num_hojas As Integer = Integer.Parse(tb_seleccionar_paginas.Text)
                         Dim cont As Integer = 1
@@ -475,7 +475,10 @@ Partial Public Class DividirPdf
 
     Private Sub abrir_doc(ByVal ruta As String)
 
-        ' Clearing first keeps a single viewer in the panel.
+        ' Clearing first keeps a single viewer in the panel; the previous one is disposed.
+        For Each visor As Control In spc_dividirpdf.Panel2.Controls.Cast(Of Control)().ToList()
+            visor.Dispose()
+        Next
         spc_dividirpdf.Panel2.Controls.Clear()
 
         ' The extension is the text after the last dot and is matched case-sensitively, so only a
@@ -728,7 +731,7 @@ Partial Public Class DividirPdf
         Dim lbx As New ListBox
         lbx = sender
         Dim ruta As String = lbx.SelectedItem
-        abrir_doc(ruta)
+        If ruta IsNot Nothing Then abrir_doc(ruta)
     End Sub
 
     Private Sub rb_cola_origen_CheckedChanged(sender As Object, e As EventArgs) Handles rb_cola_origen.CheckedChanged
@@ -795,6 +798,7 @@ Partial Public Class DividirPdf
                 ' list is loaded now and the search handler is removed.
                 If CDbl(auto) = 1 Then
                     cb.DataSource = Nothing
+                    RemoveHandler cb.LostFocus, AddressOf cb_autobusqueda
                     AddHandler cb.LostFocus, AddressOf cb_autobusqueda
                 Else
                     RemoveHandler cb.LostFocus, AddressOf cb_autobusqueda

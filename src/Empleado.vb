@@ -16,8 +16,9 @@ Public Class Empleado
         Dim temp As Hashtable
         temp = New Hashtable()
         Dim cnx As Conexion = New Conexion
-        If Not cnx.isOpen() Then cnx.abrirConexion()
-        Dim lector As MySqlConnector.MySqlDataReader = cnx.consulta("SELECT 
+        Try
+            If Not cnx.isOpen() Then cnx.abrirConexion()
+            Dim lector As MySqlConnector.MySqlDataReader = cnx.consulta("SELECT 
                                  e.cod_empleado,
                                  e.cod_RRHH,
                                  UPPER(CONCAT(e.apellidos, ', ', e.nombre)) AS nombre_completo,
@@ -44,15 +45,18 @@ Public Class Empleado
                                 LEFT JOIN lineas_telefonicas AS l On l.id_linea = hl.id_linea
                                 WHERE emp.id_empresa = " & Me.id_empresa & " GROUP BY e.cod_empleado, hc.id_historico_contrato
                                 ORDER BY e.apellidos ASC, e.nombre ASC")
-        todosEmpleados = New List(Of String)
-        While lector.Read()
-            Dim item_empleado As String = ""
-            item_empleado = "(" & lector("cod_empleado") & ") " & lector("nombre_completo")
-            If Not todosEmpleados.Contains(item_empleado) Then todosEmpleados.Add(item_empleado)
-        End While
-        orden.DataSource = temp
-        lector.Close()
-        cnx.cerrarConexion()
+            todosEmpleados = New List(Of String)
+            While lector.Read()
+                Dim item_empleado As String = ""
+                item_empleado = "(" & lector("cod_empleado") & ") " & lector("nombre_completo")
+                If Not todosEmpleados.Contains(item_empleado) Then todosEmpleados.Add(item_empleado)
+            End While
+            orden.DataSource = temp
+            lector.Close()
+        Finally
+            ' Cerrar la conexión cierra también el lector si la lectura ha fallado.
+            cnx.cerrarConexion()
+        End Try
         Return todosEmpleados
     End Function
     Public Sub tb_TextChanged(sender As Object, e As EventArgs)

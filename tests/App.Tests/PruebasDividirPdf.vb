@@ -227,6 +227,10 @@ Public Class PruebasDividirPdfPaginas
             div.tb_seleccionar_paginas.Text = "3"
             div.resultado_instantaneo(div.tb_seleccionar_paginas.Text)
             Assert.Equal({"p1|1, 2, 3, 4, 10|5", "p2|1, 5, 6, 7, 10|5", "p3|1, 8, 9, 10|4"}, PruebasDividirPdf.Filas(div))
+            ' Cero hojas por fichero: no hay vista previa y no se queda colgado.
+            div.tb_seleccionar_paginas.Text = "0"
+            Assert.True(Task.Run(Sub() div.resultado_instantaneo("0")).Wait(10000))
+            Assert.Empty(PruebasDividirPdf.Filas(div))
         End Using
     End Sub
 
