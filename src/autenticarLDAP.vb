@@ -28,7 +28,7 @@ Public Class autenticarLDAP
         Try
             auth.RefreshCache()
             validado = True
-            lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email LIKE '" & MySqlConnector.MySqlHelper.EscapeString(uid & "@" & dominio_real) & "'")
+            lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email LIKE '" & MySqlConnector.MySqlHelper.EscapeString(uid & "@" & dominio_real).Replace("_", "\_").Replace("%", "\%") & "'")
             While lect.Read
                 id_empleado_auth = CInt(Long.Parse(CStr(lect("cod_empleado"))))
             End While

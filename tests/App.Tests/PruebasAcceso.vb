@@ -93,8 +93,10 @@ Public Class PruebasAcceso
 
     <Fact>
     Public Sub D1_UsuarioDelDirectorioEntraYSeAbreElGestorConSuIdYPermisos()
-        Dim uid = "acceso" & marca
+        Dim uid = "acceso_" & marca
         Dim cod = UsuarioConEmpleado(uid, "clave" & marca, "Luisa", "Prueba" & marca, NuevaDelegacion(0))
+        ' Otro empleado cuyo correo solo cambia donde el usuario lleva "_": no es él.
+        Insertar("empleados", "nombre, apellidos, nombre_completo, email", "cod_empleado", "Otra", "Prueba" & marca, "Prueba" & marca & ", Otra", "accesoX" & marca & "@empresa.example")
         ' Un permiso propio y otro por su rol.
         Dim permiso_propio = Insertar("permissions", "slug", "id", "subir-" & marca)
         Dim permiso_rol = Insertar("permissions", "slug", "id", "ver-" & marca)
