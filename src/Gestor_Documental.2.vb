@@ -192,13 +192,13 @@ Partial Public Class Gestor_Documental
             Dim consulta_campo_requerido As String
             Dim tb_campo_requerido As New Object 'creamos al cuadro de texto
             ' "#" and -1 stand for a NULL column in the configuration row, and "#" in consulta
-            ' means no query is configured.
+            ' means no query is configured. A NULL setcolumnspan or is_enable counts as 1.
             tabla_campo_requerido = IIf(IsDBNull(registro_campo_requerido("tabla_origen_campo")), "#", registro_campo_requerido("tabla_origen_campo"))
             nombre_campo_requerido = IIf(IsDBNull(registro_campo_requerido("campo_id_tabla")), "#", registro_campo_requerido("campo_id_tabla"))
             campo_visible_tabla_campo_requerido = IIf(IsDBNull(registro_campo_requerido("campo_visible_tabla")), "#", registro_campo_requerido("campo_visible_tabla"))
             tipo_campo_requerido = IIf(IsDBNull(registro_campo_requerido("tipo_campo")), -1, registro_campo_requerido("tipo_campo"))
-            setcolumnspan_campo_requerido = IIf(IsDBNull(registro_campo_requerido("setcolumnspan")), "#", registro_campo_requerido("setcolumnspan"))
-            is_enable = IIf(IsDBNull(registro_campo_requerido("is_enable")), "#", registro_campo_requerido("is_enable"))
+            setcolumnspan_campo_requerido = IIf(IsDBNull(registro_campo_requerido("setcolumnspan")), 1, registro_campo_requerido("setcolumnspan"))
+            is_enable = IIf(IsDBNull(registro_campo_requerido("is_enable")), 1, registro_campo_requerido("is_enable"))
             consulta_campo_requerido = IIf(IsDBNull(registro_campo_requerido("consulta")), "#", registro_campo_requerido("consulta"))
             tb_campo_requerido = Cuadro_herramientas(tabla_campo_requerido, nombre_campo_requerido, campo_visible_tabla_campo_requerido, tipo_campo_requerido, is_enable)
             tb_campo_requerido.Dock = DockStyle.Fill

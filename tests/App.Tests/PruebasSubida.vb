@@ -179,6 +179,20 @@ Public Class PruebasSubida
         Assert.Equal(datos.IdTipo, frm.colas_seleccionadas()("id_tipo_fichero"))
     End Sub
 
+    ' D4 con un campo sin setcolumnspan ni is_enable en su configuración: su cuadro sale activo, en una columna.
+    <Fact>
+    Public Sub D4_Clasificar_CampoSinAnchoNiActivoSeMuestra()
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET setcolumnspan = NULL, is_enable = NULL WHERE cod_campo = 'num_documento' AND id_gestordocumental = " & datos.IdGestor)
+        Try
+            Clasificar()
+            Dim tlp = Control_(Of TableLayoutPanel)(frm.tlp_archivos, "tlp_gb_campo_requerido")
+            Assert.True(Caja("num_documento").Enabled)
+            Assert.Equal(1, tlp.GetColumnSpan(Caja("num_documento")))
+        Finally
+            DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET setcolumnspan = 3, is_enable = 1 WHERE cod_campo = 'num_documento' AND id_gestordocumental = " & datos.IdGestor)
+        End Try
+    End Sub
+
     ' Cuadro de un campo requerido: el control a la derecha de su botón.
     Private Function Caja(campo As String) As Control
         Dim tlp = Control_(Of TableLayoutPanel)(frm.tlp_archivos, "tlp_gb_campo_requerido")
