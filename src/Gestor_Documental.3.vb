@@ -189,13 +189,13 @@ Partial Public Class Gestor_Documental
         Dim order_by = " ORDER BY a.id_upload DESC"
         Dim left_join = ""
         Dim tabla_upload = ""
-        ' Only id_tipo_fichero shapes the query. Other chosen keys count toward count_colas but
+        ' Only id_tipo_fichero shapes the query and counts toward count_colas. Other chosen keys
         ' add nothing to it.
         For Each entry As DictionaryEntry In HtColas
             If entry.Value <> -1 Then
-                count_colas += 1
                 Select Case entry.Key
                     Case "id_tipo_fichero"
+                        count_colas += 1
                         ' All three lookups read the same gestorDocumental_gestion_upload row for
                         ' the chosen file type.
                         txt_colas = "TIPO FICHERO - " & consulta_string("SELECT documento FROM gestorDocumental_gestion_upload WHERE id_tipo_fichero = " & entry.Value, "documento")

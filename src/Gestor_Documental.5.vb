@@ -72,9 +72,8 @@ Partial Public Class Gestor_Documental
 
         ' Cutting the last 7 of the 13 characters in ", ') ', '(', " keeps ", ') '", so every
         ' field ends up wrapped as "(value) ". For two fields and id 15 the result reads "15<> (X)
-        ' (Y) ". With no visible required fields the string is empty and Substring throws
-        ' ArgumentOutOfRangeException.
-        sql_campos_left_join = sql_campos_left_join.Substring(0, sql_campos_left_join.Length() - 7)
+        ' (Y) ". With no visible required fields only ") " is added, and the id reads "15<> () ".
+        sql_campos_left_join = If(sql_campos_left_join = "", "') '", sql_campos_left_join.Substring(0, sql_campos_left_join.Length() - 7))
         sql_consulta = "SELECT CONCAT(a.id_upload, '<> (', " & sql_campos_left_join & " ) as resultado FROM " & tabla & " as a " & sql_left_join
 
 

@@ -377,6 +377,29 @@ Public Class PruebasSubida
         Assert.Equal(DatosSubida.Md5(ruta), DatosSubida.Md5(visor.src))
     End Sub
 
+    ' D8 sin tipo de fichero elegido (solo el módulo): avisa de que no hay cola que ver.
+    <Fact>
+    Public Sub D8_VerArchivados_SoloModuloAvisa()
+        Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
+        Assert.Equal({"No ha seleccionado ninguna cola para ver."}, Dialogos.CerrandoMensajes(Sub() Accion("bt_ver")))
+        Assert.Empty(Control_(Of ListBox)(Grupo(frm.tlp_archivos, "gb_ver_doc_archivados"), "Lstver_doc_archivados").Items)
+    End Sub
+
+    ' D8 de un tipo sin campos requeridos visibles: lista lo archivado solo con su id_upload.
+    <Fact>
+    Public Sub D8_VerArchivados_TipoSinCamposVisibles()
+        Dim idUpload = datos.Archivado(datos.NuevoPdf("d8_sin_campos.pdf", 1), datos.IdDelegacion, "D8-S")
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET is_visible_campo_requerido = '0' WHERE id_gestordocumental = " & datos.IdGestor)
+        Try
+            Assert.Equal({"No hay configuración para la opcion seleccionada"}, Dialogos.CerrandoMensajes(Sub() Clasificar()))
+            Accion("bt_ver")
+            Dim lista = Control_(Of ListBox)(Grupo(frm.tlp_archivos, "gb_ver_doc_archivados"), "Lstver_doc_archivados")
+            Assert.Contains(idUpload & "<> () ", lista.Items.Cast(Of Object).Select(Function(i) Convert.ToString(i)))
+        Finally
+            DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_campos SET is_visible_campo_requerido = '1' WHERE id_gestordocumental = " & datos.IdGestor)
+        End Try
+    End Sub
+
     Private Function Subida(ruta As String) As DataRow
         Return DatosSubida.Filas("SELECT * FROM uploads WHERE hash = '" & DatosSubida.Md5(ruta) & "'").Rows.Cast(Of DataRow).Single()
     End Function
