@@ -221,7 +221,7 @@ Partial Public Class Gestor_Documental
                             ' A destination row whose comparison column equals this grid row's
                             ' value means the document is already registered there, and the file
                             ' then goes into no list.
-                            If dr_row(nm_cmp_id_upload) = val_campo_comparar Then
+                            If Not IsDBNull(dr_row(nm_cmp_id_upload)) AndAlso dr_row(nm_cmp_id_upload) = val_campo_comparar Then
                                 existe = True
                                 Exit For
                             End If

@@ -457,6 +457,39 @@ Public Class PruebasSubida
         Assert.Equal(1L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(completo)("id_upload"))))
     End Sub
 
+    ' D10 "Subir Documentos" otra vez, contestando Sí, con una fila destino cuya columna comparada queda nula.
+    <Fact>
+    Public Sub D10_VolverARegistrar_FilaDestinoConCampoNulo()
+        Dim ruta = datos.NuevoPdf("d10_nulo.pdf", 1, "d10_nulo")
+        Dim idNulo = -New Random().Next(1, 1000000)
+        DatosSubida.Ejecutar("INSERT INTO " & DatosSubida.TablaDestino & " (id, id_upload, id_delegacion, num_documento) VALUES (" & idNulo & ", 0, NULL, 'nulo')")
+        Try
+            Clasificar()
+            AbrirCarpetaDePrueba("d10_nulo")
+            EscribirDelegacion()
+            Pulsar(Boton("id_delegacion"))
+            Caja("num_documento").Text = "D10-N"
+            Pulsar(Boton("num_documento"))
+            Dim subir = Control_(Of Button)(Rejilla().Parent, "Bt_subir")
+            Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(subir)))
+            Dim reloj As New Timer With {.Interval = 50}
+            AddHandler reloj.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(v) v.GetType().Name = "MessageBoxForm").ToList()
+                                           f.DialogResult = DialogResult.Yes
+                                       Next
+                                   End Sub
+            reloj.Start()
+            Try
+                Pulsar(subir)
+            Finally
+                reloj.Stop()
+            End Try
+            Assert.Equal(1L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(ruta)("id_upload"))))
+        Finally
+            DatosSubida.Ejecutar("DELETE FROM " & DatosSubida.TablaDestino & " WHERE id = " & idNulo)
+        End Try
+    End Sub
+
     ' Un pendiente nuevo en la cola, elegido en su rejilla con sus campos completos; devuelve su id_upload.
     Private Function PendienteCompletado(nombre As String, numero As String) As Integer
         Dim idUpload = datos.EnCola(datos.NuevoPdf(nombre & ".pdf", 1))
