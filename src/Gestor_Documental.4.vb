@@ -293,7 +293,7 @@ Partial Public Class Gestor_Documental
 
         Dim dt_coladoc As DataTable
 
-        If IsNothing(campo_id_tabla_origen) = True Or IsNothing(campo_codigo_tabla_origen) = True Then
+        If campo_id_tabla_origen = "" Or campo_codigo_tabla_origen = "" Then
 
         Else
 

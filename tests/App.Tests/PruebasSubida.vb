@@ -310,6 +310,12 @@ Public Class PruebasSubida
         Assert.Equal(DatosSubida.Md5(ruta), DatosSubida.Md5(visor.src))
     End Sub
 
+    ' D7: una tabla de origen sin fila en los tipos de cola no da lista.
+    <Fact>
+    Public Sub D7_ColaDeTablaSinConfiguracion_NoDaLista()
+        Assert.Null(frm.ver_coladoc(1, "x_sin" & datos.Sello, "Q"))
+    End Sub
+
     ' D9: un archivo nuevo va a uploads, a cola_pendientes por SFTP y a la cola; uno en cola se reasigna a otros códigos.
     <Fact>
     Public Sub D9_EnviarACola_SubeElNuevoYReasignaElEncolado()
