@@ -280,24 +280,27 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
         Dim empleados As New Empleado(_auth_id, Me.todosEmpleados)
         Me.todosEmpleados = empleados.getEmpleados
 
-        ' When no control with the searched name is found, the handlers attach to these new
+        ' The controls are looked up and hooked on the UI thread, once Load has finished adding
+        ' them. When no control with the searched name is found, the handlers attach to these new
         ' controls, which are never added to the form.
-        Dim grupo_empleados As New GroupBox
-        Dim txt_empleado As New TextBox
-        Dim lbx_empleados As New ListBox
-        For Each ctrl As Control In Me.ObtenerControles(Of GroupBox)(tlp_modulos)
-            If ctrl.Name = "gb_empleados" Then grupo_empleados = ctrl
-        Next
-        For Each ctrl As Control In Me.ObtenerControles(Of TextBox)(grupo_empleados)
-            If ctrl.Name = "txt_nombre" Then txt_empleado = ctrl
-        Next
-        For Each ctrl As Control In Me.ObtenerControles(Of ListBox)(grupo_empleados)
-            If ctrl.Name = "lbx_nombre" Then lbx_empleados = ctrl
-        Next
+        Me.BeginInvoke(New MethodInvoker(Sub()
+            Dim grupo_empleados As New GroupBox
+            Dim txt_empleado As New TextBox
+            Dim lbx_empleados As New ListBox
+            For Each ctrl As Control In Me.ObtenerControles(Of GroupBox)(tlp_modulos)
+                If ctrl.Name = "gb_empleados" Then grupo_empleados = ctrl
+            Next
+            For Each ctrl As Control In Me.ObtenerControles(Of TextBox)(grupo_empleados)
+                If ctrl.Name = "txt_nombre" Then txt_empleado = ctrl
+            Next
+            For Each ctrl As Control In Me.ObtenerControles(Of ListBox)(grupo_empleados)
+                If ctrl.Name = "lbx_nombre" Then lbx_empleados = ctrl
+            Next
 
-        AddHandler txt_empleado.TextChanged, AddressOf empleados.tb_TextChanged
-        AddHandler txt_empleado.Click, AddressOf empleados.input_Click
-        AddHandler lbx_empleados.KeyUp, AddressOf empleados.lista_autocomplete_KeyUp
+            AddHandler txt_empleado.TextChanged, AddressOf empleados.tb_TextChanged
+            AddHandler txt_empleado.Click, AddressOf empleados.input_Click
+            AddHandler lbx_empleados.KeyUp, AddressOf empleados.lista_autocomplete_KeyUp
+        End Sub))
 
     End Sub
     Private Sub Gestion_documentacion_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
