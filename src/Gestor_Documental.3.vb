@@ -117,7 +117,7 @@ Partial Public Class Gestor_Documental
     ''' </summary>
     Sub Abrir_gb_ver_doc_archivados(sender As Object, e As EventArgs)
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
-            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+            tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
         Dim gb As New GroupBox
         gb = Gb_ver_doc_archivados("gb_ver_doc_archivados", "Archivos guardados en gestor documental segun tipo fichero seleccionado")
@@ -349,7 +349,7 @@ Partial Public Class Gestor_Documental
     ''' </summary>
     Sub Abrir_gb_leer_correos(ByVal sender As Object, ByVal e As EventArgs)
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
-            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+            tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
         Dim gb As New GroupBox
         gb = Gb_leer_correos("Gb_leer_correos", "Gestionar Correos Entrantes")
@@ -358,7 +358,7 @@ Partial Public Class Gestor_Documental
 
     Sub Abrir_gb_opendirectory(ByVal sender As Object, ByVal e As EventArgs)
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
-            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+            tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
         Dim gb As New GroupBox
         gb = Gb_leer_correos("gb_openfile_directory", "Explorar Archivos")
@@ -366,7 +366,7 @@ Partial Public Class Gestor_Documental
     End Sub
     Sub Abrir_gb_opencola(ByVal sender As Object, ByVal e As EventArgs)
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
-            tlp_archivos.Controls.Remove(tlp_archivos.GetControlFromPosition(0, 1))
+            tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
         Dim gb As New GroupBox
         gb = Gb_opencola("gb_opencola", "Explorar ColaDoc")

@@ -175,6 +175,8 @@ Partial Public Class Gestor_Documental
 
         For Each ctrl As Control In pnl_visor.Controls
             pnl_visor.Controls.Remove(ctrl)
+            If TypeOf ctrl Is PictureBox AndAlso CType(ctrl, PictureBox).Image IsNot Nothing Then CType(ctrl, PictureBox).Image.Dispose()
+            ctrl.Dispose()
         Next
 
         ' File name is the text after the last backslash. ruta keeps the folder with its trailing

@@ -444,7 +444,11 @@ Partial Public Class Gestor_Documental
             End If
         Next
         ' The panel is cleared after the loop because the paths are read from the viewer controls.
+        Dim controles_visor As Control() = pnl_visor.Controls.Cast(Of Control).ToArray()
         pnl_visor.Controls.Clear()
+        For Each control_visor As Control In controles_visor
+            control_visor.Dispose()
+        Next
     End Sub
 
     Public Function crear_tlp(ByVal col As Integer, ByVal fila As Integer, ByVal nombre As String) As TableLayoutPanel
