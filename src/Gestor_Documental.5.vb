@@ -597,9 +597,8 @@ Partial Public Class Gestor_Documental
             Dim posicion_final As Integer = txt.IndexOf(ag_corchete_derecho) - 1
 
             ' This matches the "(id) cod" text built in Cuadro_herramientas. For "(12) ABC" the
-            ' start is 0 + 1 = 1, the second argument is 3 - 1 = 2, and Substring(1, 2) gives
-            ' "12".
-            valor = txt.Substring(posicion_inicial, posicion_final)
+            ' start is 0 + 1 = 1, the end is 3 - 1 = 2, and Substring(1, 2 - 1 + 1) gives "12".
+            valor = txt.Substring(posicion_inicial, posicion_final - posicion_inicial + 1)
         End If
         Return valor
     End Function
