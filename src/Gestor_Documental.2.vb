@@ -133,6 +133,12 @@ Partial Public Class Gestor_Documental
                             tlp_modulos.Controls.Remove(controlDesinstanciado)
                         End If
                     Next
+                Case "tipos_ficheros"
+                    For Each controlDesinstanciado As Control In ObtenerControles(Of GroupBox)(tlp_modulos)
+                        If controlDesinstanciado.Name = "tipos_ficheros" Then
+                            tlp_modulos.Controls.Remove(controlDesinstanciado)
+                        End If
+                    Next
             End Select
             For Each controlDesinstanciado As Control In ObtenerControles(Of GroupBox)(tlp_archivos)
                 If controlDesinstanciado.Name = "gb_campo_requerido" Or controlDesinstanciado.Name = "gb_dtg_multiple" Then
