@@ -61,7 +61,7 @@ namespace GestorDocumental
                     List<cls_Archivo> listaDocumentos = new List<cls_Archivo>();
                     command.CommandType = CommandType.StoredProcedure;
                     command.CommandText = "sp_DatosDocumentos_Proceso";
-                    command.Connection = objConexion.m_ObtenerConexionAmbiente();
+                    command.Connection = objAcceso.m_ObtenerConexionAmbiente();
                     command.Parameters.Add("@Referencia", SqlDbType.NVarChar).Value = pm_Referencia;
                     command.Parameters.Add("@IdBiblioteca", SqlDbType.NVarChar).Value = pm_IdBiblioteca;
                     SqlDataReader lector = command.ExecuteReader();
@@ -165,6 +165,7 @@ namespace GestorDocumental
                         respuesta = task.Result;
                     }
 
+                    objAcceso.m_ObtenerConexionAmbiente().Close();
                 }
                 else
                 {
@@ -200,7 +201,7 @@ namespace GestorDocumental
                     List<cls_Archivo> listaDocumentos = new List<cls_Archivo>();
                     command.CommandType = CommandType.StoredProcedure;
                     command.CommandText = "sp_DatosDocumentos_Proceso";
-                    command.Connection = objConexion.m_ObtenerConexionAmbiente();
+                    command.Connection = objAcceso.m_ObtenerConexionAmbiente();
                     command.Parameters.Add("@Referencia", SqlDbType.NVarChar).Value = pm_Referencia;
                     command.Parameters.Add("@IdBiblioteca", SqlDbType.NVarChar).Value = pm_IdBiblioteca;
                     SqlDataReader lector = command.ExecuteReader();
@@ -279,7 +280,7 @@ namespace GestorDocumental
                 {
                     command.CommandType = CommandType.StoredProcedure;
                     command.CommandText = "sp_DatosDocumentoProceso";
-                    command.Connection = objConexion.m_ObtenerConexionAmbiente();
+                    command.Connection = objAcceso.m_ObtenerConexionAmbiente();
                     command.Parameters.Add("@Referencia", SqlDbType.NVarChar).Value = pm_Referencia;
                     command.Parameters.Add("@IdBiblioteca", SqlDbType.NVarChar).Value = pm_IdBiblioteca;
                     SqlDataReader lector = command.ExecuteReader();

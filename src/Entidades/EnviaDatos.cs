@@ -77,7 +77,7 @@ namespace GestorDocumental.Entidades
             try
             {
 
-                var client = new HttpClient();
+                using var client = new HttpClient();
                 string apiUrl = Parametros.apiUrl;
                 // These codes are escaped because they are concatenated into the query string. The
                 // token is inserted as it stands.
@@ -97,7 +97,7 @@ namespace GestorDocumental.Entidades
 
 
                
-                HttpResponseMessage response = await client.GetAsync(string.Empty);
+                using HttpResponseMessage response = await client.GetAsync(string.Empty);
 
                 string responseBody = await response.Content.ReadAsStringAsync();
                 cls_ApiResponse respuesta = JsonConvert.DeserializeObject<cls_ApiResponse>(responseBody);
@@ -136,6 +136,10 @@ namespace GestorDocumental.Entidades
                 // The full exception text, stack trace included, goes into CodigoDevolucion.
                 resultado.CodigoDevolucion = "Error: " + exception;
                 resultado.Resultado = "Error";
+            }
+            finally
+            {
+                ((System.ServiceModel.ICommunicationObject)Documento).Abort();
             }
 
             return resultado;

@@ -26,7 +26,7 @@ namespace GestorDocumental.LogicaNegocio
             cmdTabla.CommandType = CommandType.StoredProcedure;
             cmdTabla.CommandText = "Urlfirmas";
             cmdTabla.Connection = objConexion.m_ObtenerConexionAmbiente();
-            SqlDataReader drTabla = cmdTabla.ExecuteReader();
+            using SqlDataReader drTabla = cmdTabla.ExecuteReader(CommandBehavior.CloseConnection);
             while (drTabla.Read())
             {
                 cls_TramiteFirma objclsTramite = new cls_TramiteFirma();
@@ -69,7 +69,7 @@ namespace GestorDocumental.LogicaNegocio
             cmdTabla.CommandType = CommandType.StoredProcedure;
             cmdTabla.CommandText = "sp_ConsultaProcesosConValor";
             cmdTabla.Connection = objConexion.m_ObtenerConexionAmbiente();
-            SqlDataReader drTabla = cmdTabla.ExecuteReader();
+            using SqlDataReader drTabla = cmdTabla.ExecuteReader(CommandBehavior.CloseConnection);
             while (drTabla.Read())
             {
                 clsTramite objclsTramite = new clsTramite();
