@@ -599,8 +599,20 @@ namespace GestorDocumental
                 List<Entidades.cls_TramiteFirma> lstTramites = objTramite.m_ListarTramitesUrlfirma();
                 foreach (Entidades.cls_TramiteFirma tr in lstTramites)
                 {
-                    LogicaNegocio.clsNotificacionesLO objNotificacion = new LogicaNegocio.clsNotificacionesLO();
-                    objNotificacion.m_EnviarCorreoUrlFirmas(tr.correoElectronico, tr.referencia, tr.nombreUsuario, tr.url);
+                    try
+                    {
+                        LogicaNegocio.clsNotificacionesLO objNotificacion = new LogicaNegocio.clsNotificacionesLO();
+                        objNotificacion.m_EnviarCorreoUrlFirmas(tr.correoElectronico, tr.referencia, tr.nombreUsuario, tr.url);
+                    }
+                    catch (Exception ex)
+                    {
+                        new LogicaNegocio.clsLogLO().m_GenerarLog(
+                            "m_EnvioNotificacionMasivaUrl",
+                            "Correo: " + tr.correoElectronico + " | Referencia: " + tr.referencia + " | URL: " + tr.url,
+                            ex.ToString(),
+                            "Error al intentar enviar correo"
+                        );
+                    }
                 }
 
                 return "Método finalizado";

@@ -130,11 +130,12 @@ namespace Notificaciones.Tests
             Assert.DoesNotContain("PRUEBA-W6-LISTA", log);
         }
 
-        // W7: cada fila de Urlfirmas recibe su enlace de firma.
+        // W7: cada fila de Urlfirmas recibe su enlace de firma; un correo mal escrito no detiene a los siguientes.
         [Fact]
         public void W7_EnvioNotificacionMasivaUrl_EnviaACadaFirmanteSuEnlace()
         {
             Ejecutar("DELETE FROM firmas_pendientes WHERE Referencia = 'PRUEBA-W7'");
+            Ejecutar("INSERT INTO firmas_pendientes (Referencia, Correo, Nombre, UrlFirma) VALUES ('PRUEBA-W7', 'firmante.error@@correo.example', 'Firmante Erroneo', 'http://127.0.0.1:8090/firmas')");
             Ejecutar("INSERT INTO firmas_pendientes (Referencia, Correo, Nombre, UrlFirma) VALUES ('PRUEBA-W7', @correo, @nombre, @url)",
                 ("@correo", "firmante.prueba@correo.example"),
                 ("@nombre", "Firmante de Prueba"),
@@ -153,7 +154,7 @@ namespace Notificaciones.Tests
 
             Assert.Equal("Método finalizado", resultado);
             var recibidos = Buzon.Nuevos(buzonAntes);
-            Assert.Equal(filas, recibidos.Count);
+            Assert.Equal(filas - 1, recibidos.Count);
             var mensaje = Para(recibidos, "firmante.prueba@correo.example");
             Assert.Equal("notificaciones", mensaje.Headers["X-Relay-Usuario"]);
             var destinatario = (MailboxAddress)mensaje.To.Single();
