@@ -365,20 +365,20 @@ namespace GestorDocumental
 
         public static string ObtenerNombre(string nombreArchivo)
         {
-            string nombreSinExtension = "";
+            string nombreSinExtension = nombreArchivo;
 
             // Obteniendo el nombre sin extensión
             int indiceExtension = nombreArchivo.LastIndexOf('.');
             if (indiceExtension != -1)
             {
                 nombreSinExtension = nombreArchivo.Substring(0, indiceExtension);
-
-                // Eliminando los tildes del nombre
-                nombreSinExtension = RemoveDiacritics(nombreSinExtension);
-
-                // Eliminar caracteres inválidos
-                nombreSinExtension = RemoveInvalidFileNameChars(nombreSinExtension);
             }
+
+            // Eliminando los tildes del nombre
+            nombreSinExtension = RemoveDiacritics(nombreSinExtension);
+
+            // Eliminar caracteres inválidos
+            nombreSinExtension = RemoveInvalidFileNameChars(nombreSinExtension);
 
             return nombreSinExtension;
         }

@@ -83,7 +83,7 @@ namespace Servicios.Tests
         [InlineData("Cédula #1, año.txt", "Cedula__1__ano")]
         [InlineData("informe.final.pdf", "informe.final")]
         [InlineData("Peña/Ñandú S.A.doc", "Pena_Nandu_S.A")]
-        [InlineData("sin_extension", "")]
+        [InlineData("sin extensión", "sin_extension")]
         public void ObtenerNombre_QuitaExtensionTildesYCaracteresNoValidos(string archivo, string esperado)
         {
             Assert.Equal(esperado, Services.ObtenerNombre(archivo));
