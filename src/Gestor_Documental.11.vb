@@ -140,6 +140,11 @@ Partial Public Class Gestor_Documental
                 Next
             End If
         End If
+        If Not LISTA_ESTACIONES_COLAPRO.Count = 0 Then
+            For j As Integer = 0 To LISTA_ESTACIONES_COLAPRO.Count - 1
+                id_colaupload = Tabla_coladoc(hsh_colas, LISTA_ESTACIONES_COLAPRO(j))
+            Next
+        End If
 
         MsgBox("Proceso concluido")
     End Sub

@@ -306,7 +306,7 @@ Partial Public Class Gestor_Documental
                             hsh_row.Add("hsh_row", hsh_campos_requeridos)
                             hsh_row.Add("extension", extension)
 
-                            LstArchivosExistentes_Cola_Gestionados_destino.Add(hsh_row)
+                            LstArchivosExistentes_Cola_pendiente.Add(hsh_row)
 
                         Else
 

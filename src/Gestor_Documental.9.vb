@@ -154,6 +154,13 @@ Partial Public Class Gestor_Documental
                 Next
             End If
         End If
+        If lst_cola_gestionar_mas_extension.Count <> 0 Then
+            ' Incomplete files not yet managed stay in the queue; Tabla_coladoc offers to reassign
+            ' each one to the selected codes.
+            For cola_gestionar_incompleta As Integer = 0 To lst_cola_gestionar_mas_extension.Count - 1
+                id_colaupload = Tabla_coladoc(hsh_colas, lst_cola_gestionar_mas_extension(cola_gestionar_incompleta))
+            Next
+        End If
         ' This message is shown even when every list was empty.
         MsgBox("Proceso concluido")
     End Sub

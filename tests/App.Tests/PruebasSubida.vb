@@ -498,6 +498,8 @@ Public Class PruebasSubida
 
     ' Un pendiente nuevo en la cola, elegido en su rejilla con sus campos completos; devuelve su id_upload.
     Private Function PendienteCompletado(nombre As String, numero As String) As Integer
+        ' La rejilla de la cola trae todos los pendientes del módulo: se retiran los que dejaron otras pruebas.
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload_cola SET f_eliminar = Now() WHERE f_eliminar IS NULL AND f_gestionar IS NULL AND id_modulo = " & datos.IdModulo)
         Dim idUpload = datos.EnCola(datos.NuevoPdf(nombre & ".pdf", 1))
         Pulsar(Control_(Of Button)(Grupo(frm.tlp_modulos, "modulos"), datos.IdModulo.ToString()))
         Accion("bt_explorar_cola")
@@ -531,6 +533,19 @@ Public Class PruebasSubida
         AssertArchivado(idUpload, "D10-CU")
     End Sub
 
+    ' Aviso de Tabla_coladoc al dejar en la cola un documento que ya está en ella.
+    Private ReadOnly avisoEnCola As String() = {"El documento ya está asignado a una cola de documentacion", "¿Desea asignarlo a la cola actualmente seleccionada?", "Proceso concluido"}
+
+    ' D10 con la cola abierta, "añadir documento" y "Subir Documentos": el pendiente con un campo vacío sigue en
+    ' espera y se avisa de que está en una cola, como los demás incompletos.
+    <Fact>
+    Public Sub D10_DesdeCola_ElIncompletoSigueEnEsperaYSeAvisa()
+        Dim idUpload = PendienteCompletado("d10_cola_incompleto", "")
+        Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
+        AssertEnEspera(idUpload)
+    End Sub
+
     ' D10 "añadir documento": el archivo elegido con sus campos completos se archiva; con un campo vacío espera en la cola.
     <Fact>
     Public Sub D10_AnadirDocumento_ArchivaElCompletoYDejaEsperarElIncompleto()
@@ -549,6 +564,19 @@ Public Class PruebasSubida
         Elegir(Control_(Of ListBox)(frm.tlp_archivos, "LstArchivos"), "d10_dos.pdf")
         Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
         AssertEnEspera(Subida(incompleto)("id_upload"))
+    End Sub
+
+    ' D10 "añadir documento": el archivo elegido que ya espera en la cola, con un campo vacío, sigue en espera y se avisa.
+    <Fact>
+    Public Sub D10_AnadirDocumento_ElEncoladoIncompletoSigueEnEsperaYSeAvisa()
+        Dim ruta = datos.NuevoPdf("d10_encolado.pdf", 1, "d10_encolado")
+        Dim idUpload = datos.EnCola(ruta)
+        Clasificar()
+        Dim archivos = AbrirCarpetaDePrueba("d10_encolado")
+        EscribirDelegacion()
+        Dialogos.CerrandoMensajes(Sub() Elegir(archivos, "d10_encolado.pdf"))
+        Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertEnEspera(idUpload)
     End Sub
     ' D12: la pestaña de hash (usuario 5647) escribe en uploads el MD5 de cada archivo de una carpeta del servidor.
     <Fact>
