@@ -198,20 +198,21 @@ Partial Public Class Gestor_Documental
             End If
         Next
 
-        Dim cliente_sftp As SftpClient = New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
-        cliente_sftp.Connect()
+        Using cliente_sftp As SftpClient = New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+            cliente_sftp.Connect()
 
-        If Not cliente_sftp.Exists(ruta_destino) Then
-            cliente_sftp.CreateDirectory(ruta_destino)
-        End If
+            If Not cliente_sftp.Exists(ruta_destino) Then
+                cliente_sftp.CreateDirectory(ruta_destino)
+            End If
 
-        cliente_sftp.ChangeDirectory(ruta_destino)
+            cliente_sftp.ChangeDirectory(ruta_destino)
 
-        Dim archivo As FileStream = New FileStream(ruta, FileMode.Open)
-        cliente_sftp.BufferSize = 4096
-        cliente_sftp.UploadFile(archivo, id_upload & "." & extension)
-        archivo.Close()
-        cliente_sftp.Disconnect()
+            Using archivo As FileStream = New FileStream(ruta, FileMode.Open)
+                cliente_sftp.BufferSize = 4096
+                cliente_sftp.UploadFile(archivo, id_upload & "." & extension)
+            End Using
+            cliente_sftp.Disconnect()
+        End Using
 
         Return id_upload
     End Function

@@ -91,14 +91,15 @@ Partial Public Class Gestor_Documental
                     ' nombre_fichero "125" and extension "pdf"; for "125.a.pdf" it gives "a".
                     extension = Directory_file.Name.ToString.Split(".")(1)
                     nombre_fichero = Directory_file.Name.ToString.Split(".")(0)
-                    Dim fs As FileStream = File.OpenWrite(Path.Combine(directory_destino, Directory_file.Name))
-                    sftp.DownloadFile(Directory_file.FullName, fs)
-                    fs.Close()
+                    Using fs As FileStream = File.OpenWrite(Path.Combine(directory_destino, Directory_file.Name))
+                        sftp.DownloadFile(Directory_file.FullName, fs)
+                    End Using
                     ' The first matching file wins; later files with the same id are ignored.
                     Exit For
                 End If
             End If
         Next Directory_file
+        sftp.Dispose()
 
         ' If no remote file matched, extension stays empty and nothing is shown; every case other
         ' than "pdf" is currently empty.
