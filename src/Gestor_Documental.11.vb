@@ -36,6 +36,7 @@ Partial Public Class Gestor_Documental
         Dim extension As String
         For c As Integer = 0 To dtg_multiple.Rows.Count - 1
             id_colaupload = dtg_multiple.Rows(c).Cells("Archivo").Value.ToString.Split("<")(0)
+            If consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload") = "" Then Continue For
             id_upload = consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload")
             extension = consulta_string("SELECT extension FROM uploads WHERE id_upload = " & id_upload, "extension")
             Dim hsh_row_imp As Hashtable = New Hashtable

@@ -39,6 +39,9 @@ Partial Public Class Gestor_Documental
             ' The "Archivo" cell starts with the queue id, followed by "<". For example, "17<..."
             ' gives 17. Any text that is not numeric makes CInt throw.
             id_colaupload = CInt(dtg.Rows(row).Cells("Archivo").Value.ToString.Split("<"c)(0))
+            ' A row whose queue entry was managed or reassigned after the list was loaded is no
+            ' longer pending, and is skipped.
+            If consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload") = "" Then Continue For
             id_upload = CInt((consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload")))
             Dim extension As String = consulta_string("SELECT extension FROM uploads WHERE id_upload = " & id_upload, "extension")
             'DISTRIBUCION

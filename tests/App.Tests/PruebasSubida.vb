@@ -525,11 +525,15 @@ Public Class PruebasSubida
         AssertArchivado(idUpload, "D10-C")
     End Sub
 
-    ' D10 "añadir documento" con la cola abierta: el pendiente completado se archiva.
+    ' D10 "añadir documento" con la cola abierta: el pendiente completado se archiva; al volver a pulsar con la
+    ' misma rejilla, ya no está pendiente y se salta.
     <Fact>
     Public Sub D10_AnadirDocumentoDesdeCola_ElCompletadoSeArchiva()
         Dim idUpload = PendienteCompletado("d10_cola_uno", "D10-CU")
         Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertArchivado(idUpload, "D10-CU")
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        Assert.Equal({"Proceso concluido"}, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
         AssertArchivado(idUpload, "D10-CU")
     End Sub
 
