@@ -271,7 +271,7 @@ Partial Public Class Gestor_Documental
                             hsh_archivo_completo.Add("archivo", idupload)
                             hsh_archivo_completo.Add("hsh_row", hsh_archivo_y_row)
                             hsh_archivo_completo.Add("extension", ext_doc)
-                            hshArchivos_error.Add(hsh_archivo_completo)
+                            hshArchivos_movimiento.Add(hsh_archivo_completo)
                         Else
                             'hashtable
                             Dim hsh_archivo_completo As Hashtable = New Hashtable

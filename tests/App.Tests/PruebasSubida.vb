@@ -570,7 +570,7 @@ Public Class PruebasSubida
         AssertEnEspera(Subida(incompleto)("id_upload"))
     End Sub
 
-    ' D10 "añadir documento": el archivo elegido que ya espera en la cola, con un campo vacío, sigue en espera y se avisa.
+    ' D10 "añadir documento" y "Subir Documentos": el archivo que ya espera en la cola, con un campo vacío, sigue en espera y se avisa.
     <Fact>
     Public Sub D10_AnadirDocumento_ElEncoladoIncompletoSigueEnEsperaYSeAvisa()
         Dim ruta = datos.NuevoPdf("d10_encolado.pdf", 1, "d10_encolado")
@@ -580,6 +580,8 @@ Public Class PruebasSubida
         EscribirDelegacion()
         Dialogos.CerrandoMensajes(Sub() Elegir(archivos, "d10_encolado.pdf"))
         Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
+        AssertEnEspera(idUpload)
+        Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
         AssertEnEspera(idUpload)
     End Sub
     ' D12: la pestaña de hash (usuario 5647) escribe en uploads el MD5 de cada archivo de una carpeta del servidor.
