@@ -89,11 +89,11 @@ Partial Public Class Gestor_Documental
                         Case "decimal"
                             valor_col = valor_numerico_sql(valor_col.Replace(",", "."), column.ColumnName)
                         Case "double"
-                            valor_col = valor_numerico_sql(valor_col, column.ColumnName)
+                            valor_col = valor_numerico_sql(valor_col.Replace(",", "."), column.ColumnName)
                         Case "enum"
                             valor_col = "'" & valor_col & "'"
                         Case "float"
-                            valor_col = "'" & valor_col & "'"
+                            valor_col = "'" & valor_col.Replace(",", ".") & "'"
                         Case "varchar"
                             valor_col = "'" & valor_col & "'"
                         Case "char"
@@ -105,9 +105,9 @@ Partial Public Class Gestor_Documental
                         Case "blob"
                             valor_col = "'" & valor_col & "'"
                         Case "timestamp"
-                            valor_col = "'" & CDate(valor_col).ToString("yyyy-MM-dd") & "'"
+                            valor_col = "'" & CDate(valor_col).ToString("yyyy-MM-dd HH:mm:ss") & "'"
                         Case "time"
-                            valor_col = "'" & CDate(valor_col).ToString("yyyy-MM-dd") & "'"
+                            valor_col = "'" & CDate(valor_col).ToString("HH:mm:ss") & "'"
                         Case "date"
                             valor_col = "'" & CDate(valor_col).ToString("yyyy-MM-dd") & "'"
                         Case "datetime" 'Para insertar en Mysql, hay que pasar fecha de 'java' a 'mysql'
@@ -137,7 +137,8 @@ Siguiente:
                 id = ejecutar_insert("INSERT INTO " & tabla & " (" & hsh_sql_columnas & ") SELECT " & hsh_sql_valores & " FROM " & tabla & " WHERE " & campo_id & " = " & id)
                 MsgBox("Modificación realizada")
             Catch ex As Exception
-
+                ejecutar_update("UPDATE " & tabla & " SET f_eliminar = Null, e_eliminar = Null WHERE " & campo_id & " = " & id)
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
 
         End If

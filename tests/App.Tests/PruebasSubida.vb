@@ -349,6 +349,54 @@ Public Class PruebasSubida
         Assert.Equal(datos.IdDelegacion, CInt(filas(1)("id_delegacion")))
         Assert.Equal(datos.IdTipo, CInt(filas(1)("id_tipo_fichero")))
     End Sub
+
+    ' Tabla con columnas de los tipos que convierten update_insert_select_tabla (D9) y registro_tabla_upload_personalizada (D10).
+    Private Const TablaTipos As String = "prueba_tipos_columna"
+    Private Function FilaDeTipos(codigo As String) As Integer
+        DatosSubida.Ejecutar("CREATE TABLE IF NOT EXISTS " & TablaTipos & " (id INT AUTO_INCREMENT PRIMARY KEY, id_upload INT, codigo VARCHAR(5), importe DOUBLE, peso FLOAT, hora TIME, marca TIMESTAMP NULL DEFAULT NULL, e_crear INT, f_crear DATETIME, e_eliminar INT, f_eliminar DATETIME)")
+        Return DatosSubida.Insertar("INSERT INTO " & TablaTipos & " (codigo, importe) VALUES (@v, 1)", codigo)
+    End Function
+
+    Private Sub AssertTipos(id As Integer)
+        Dim fila = DatosSubida.Filas("SELECT * FROM " & TablaTipos & " WHERE id = " & id).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({2.5, 0.75}, {CDbl(fila("importe")), CDbl(fila("peso"))})
+        Assert.Equal(New TimeSpan(10, 30, 15), fila("hora"))
+        Assert.Equal(New Date(2026, 12, 16, 10, 30, 45), fila("marca"))
+    End Sub
+
+    ' D9: la fila que sustituye a la modificada guarda, con la cultura española, los decimales con coma y la hora y la marca de tiempo enteras.
+    <Fact>
+    Public Sub D9_Modificacion_GuardaDecimalesHoraYMarcaDeTiempo()
+        Dim id = FilaDeTipos("D9")
+        Dim dt As New DataTable
+        dt.Columns.Add("importe", GetType(Double))
+        dt.Columns.Add("peso", GetType(Single))
+        dt.Columns.Add("hora", GetType(TimeSpan))
+        dt.Columns.Add("marca", GetType(Date))
+        dt.Rows.Add(2.5, 0.75F, New TimeSpan(10, 30, 15), New Date(2026, 12, 16, 10, 30, 45))
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Dim nuevo As Integer
+        Try
+            Assert.Equal({"Modificación realizada"}, Dialogos.CerrandoMensajes(Sub() nuevo = frm.update_insert_select_tabla(dt, TablaTipos, "id", id)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+        AssertTipos(nuevo)
+        Assert.False(IsDBNull(DatosSubida.Valor("SELECT f_eliminar FROM " & TablaTipos & " WHERE id = " & id)))
+    End Sub
+
+    ' D9: si la fila nueva no se puede insertar, la antigua sigue activa y se avisa del error.
+    <Fact>
+    Public Sub D9_Modificacion_InsercionFallidaDejaLaFilaActivaYAvisa()
+        Dim id = FilaDeTipos("D9F")
+        Dim dt As New DataTable
+        dt.Columns.Add("codigo")
+        dt.Rows.Add("DEMASIADO LARGO")
+        Dim mensajes = Dialogos.CerrandoMensajes(Sub() Assert.Equal(id, frm.update_insert_select_tabla(dt, TablaTipos, "id", id)))
+        Assert.Contains("codigo", Assert.Single(mensajes))
+        Assert.True(IsDBNull(DatosSubida.Valor("SELECT f_eliminar FROM " & TablaTipos & " WHERE id = " & id)))
+    End Sub
     ' Elige la delegación de prueba en su cuadro (autocompletado "(id) nombre").
     Private Sub EscribirDelegacion()
         Caja("id_delegacion").Text = "DLG" & datos.Sello
