@@ -111,11 +111,12 @@ Partial Public Class Gestor_Documental
                             val = val.Replace(",", ".")
                             If Not es_numero_sql(val) Then valores_validos = False
                         Case "double"
+                            val = val.Replace(",", ".")
                             If Not es_numero_sql(val) Then valores_validos = False
                         Case "enum"
                             val = literal_texto(val)
                         Case "float"
-                            val = literal_texto(val)
+                            val = literal_texto(val.Replace(",", "."))
                         Case "varchar"
                             val = literal_texto(val)
                         Case "char"
@@ -127,9 +128,9 @@ Partial Public Class Gestor_Documental
                         Case "blob"
                             val = literal_texto(val)
                         Case "timestamp"
-                            val = "'" & CDate(val).ToString("yyyy-MM-dd") & "'"
+                            val = "'" & CDate(val).ToString("yyyy-MM-dd HH:mm:ss") & "'"
                         Case "time"
-                            val = "'" & CDate(val).ToString("yyyy-MM-dd") & "'"
+                            val = "'" & CDate(val).ToString("HH:mm:ss") & "'"
                         Case "date"
                             val = "'" & CDate(val).ToString("yyyy-MM-dd") & "'"
                         Case "datetime"
@@ -163,7 +164,7 @@ Partial Public Class Gestor_Documental
             Try
                 registro = ejecutar_insert("INSERT INTO " & tabla_upload & " (" & columnas & ") VALUES (" & valor & ")")
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End If
 
@@ -267,11 +268,12 @@ Partial Public Class Gestor_Documental
                 valor = valor.Replace(",", ".")
                 If Not es_numero_sql(valor) Then valor = literal_texto(valor)
             Case "double"
+                valor = valor.Replace(",", ".")
                 If Not es_numero_sql(valor) Then valor = literal_texto(valor)
             Case "enum"
                 valor = literal_texto(valor)
             Case "float"
-                valor = literal_texto(valor)
+                valor = literal_texto(valor.Replace(",", "."))
             Case "varchar"
                 valor = literal_texto(valor)
             Case "char"
@@ -283,9 +285,9 @@ Partial Public Class Gestor_Documental
             Case "blob"
                 valor = literal_texto(valor)
             Case "timestamp"
-                valor = "'" & CDate(valor).ToString("yyyy-MM-dd") & "'"
+                valor = "'" & CDate(valor).ToString("yyyy-MM-dd HH:mm:ss") & "'"
             Case "time"
-                valor = "'" & CDate(valor).ToString("yyyy-MM-dd") & "'"
+                valor = "'" & CDate(valor).ToString("HH:mm:ss") & "'"
             Case "date"
                 valor = "'" & CDate(valor).ToString("yyyy-MM-dd") & "'"
             Case "datetime"

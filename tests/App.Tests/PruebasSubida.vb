@@ -632,6 +632,21 @@ Public Class PruebasSubida
         Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
         AssertEnEspera(idUpload)
     End Sub
+
+    ' D10: la fila de la tabla destino guarda los decimales escritos con coma y la hora y la marca de tiempo enteras.
+    <Fact>
+    Public Sub D10_TablaDestino_GuardaDecimalesHoraYMarcaDeTiempo()
+        FilaDeTipos("D10")
+        DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload SET tabla_upload = '" & TablaTipos & "' WHERE id_gestordocumental = " & datos.IdGestor)
+        Try
+            Dim campos As New Hashtable From {{"codigo", "D10"}, {"importe", "2,5"}, {"peso", "0,75"}, {"hora", "10:30:15"}, {"marca", "2026-12-16 10:30:45"}}
+            Dim id As Integer
+            Assert.Empty(Dialogos.CerrandoMensajes(Sub() id = frm.registro_tabla_upload_personalizada(0, campos, datos.IdTipo)))
+            AssertTipos(id)
+        Finally
+            DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload SET tabla_upload = '" & DatosSubida.TablaDestino & "' WHERE id_gestordocumental = " & datos.IdGestor)
+        End Try
+    End Sub
     ' D12: la pestaña de hash (usuario 5647) escribe en uploads el MD5 de cada archivo de una carpeta del servidor.
     <Fact>
     Public Sub D12_Hash_EscribeElMd5DeCadaArchivoDeLaCarpeta()
