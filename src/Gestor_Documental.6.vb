@@ -279,7 +279,7 @@ Siguiente:
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -295,7 +295,7 @@ Siguiente:
             cb_unidad.Items.Add(strUnidad)
         Next
 
-        If My.Settings.ChkUnidad Then
+        If My.Settings.ChkUnidad AndAlso My.Settings.StrUnidad < cb_unidad.Items.Count Then
             cb_unidad.SelectedIndex = My.Settings.StrUnidad
 
         Else

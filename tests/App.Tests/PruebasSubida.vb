@@ -283,6 +283,18 @@ Public Class PruebasSubida
         Assert.Equal(ruta, visor.src)
     End Sub
 
+    ' D6 con la unidad y la carpeta guardadas que ya no están: se abre la primera unidad y se avisa de la carpeta.
+    <Fact>
+    Public Sub D6_UnidadYCarpetaGuardadasQueFaltan_PrimeraUnidadYAviso()
+        My.Settings.ChkUnidad = True
+        My.Settings.StrUnidad = "9"
+        My.Settings.ChkCarpeta = True
+        My.Settings.StrCarpeta = Path.Combine(datos.Carpeta, "no_existe")
+        Dim mensajes = Dialogos.CerrandoMensajes(Sub() Accion("bt_explorar_archivos"))
+        Assert.Equal(0, Control_(Of ComboBox)(Grupo(frm.tlp_archivos, "gb_openfile_directory"), "cb_unidad").SelectedIndex)
+        Assert.Contains("no_existe", Assert.Single(mensajes))
+    End Sub
+
     ' Regla de D6, D9 y D10: un archivo cuyo MD5 ya está en uploads se avisa y cuenta como subido.
     <Fact>
     Public Sub Md5Repetido_AvisaYCuentaComoSubido()
