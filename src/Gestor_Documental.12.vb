@@ -194,9 +194,10 @@ Partial Public Class Gestor_Documental
 
         Dim ruta_actual As String = "/var/www/html/portalSolvirel/uploads/cola_pendientes/" & archivo & "." & extension
 
-        Dim sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
-        sftp.Connect()
-        sftp.RenameFile(ruta_actual, ruta_destino & "/" & archivo & "." & extension)
+        Using sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+            sftp.Connect()
+            sftp.RenameFile(ruta_actual, ruta_destino & "/" & archivo & "." & extension)
+        End Using
 
 
         Return archivo
@@ -205,7 +206,7 @@ Partial Public Class Gestor_Documental
         Dim registro As Integer
 
         Dim sql As String = "UPDATE gestorDocumental_gestion_upload_cola SET f_gestionar = Now(), e_gestionar = " & _auth_id & " WHERE id_colaupload = " & id_colaupload
-        id_colaupload = ejecutar_update(sql)
+        registro = ejecutar_update(sql)
         Return registro
     End Function
 
@@ -224,32 +225,33 @@ Partial Public Class Gestor_Documental
         Dim hash As String
 
         Dim y As New List(Of Hashtable)
-        Dim sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+        Using sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
 
-        sftp.Connect()
-        Dim listaArchivos = sftp.ListDirectory(ruta)
-        For Each archivo In listaArchivos
+            sftp.Connect()
+            Dim listaArchivos = sftp.ListDirectory(ruta)
+            For Each archivo In listaArchivos
 
-            Dim nombre As String = "SELECT tam_bytes, hash FROM uploads WHERE tam_bytes IS NULL OR hash IS NULL "
-            If archivo.Name.Split(".")(0) <> "" Then
-                Dim carpeta_descarga As String = "C:\Gestor_Documental\Descargas\"
-                Crear_directorio(carpeta_descarga)
+                Dim nombre As String = "SELECT tam_bytes, hash FROM uploads WHERE tam_bytes IS NULL OR hash IS NULL "
+                If archivo.Name.Split(".")(0) <> "" Then
+                    Dim carpeta_descarga As String = "C:\Gestor_Documental\Descargas\"
+                    Crear_directorio(carpeta_descarga)
 
-                Dim estwr As System.IO.FileStream = File.OpenWrite(Path.Combine(carpeta_descarga, archivo.Name))
-                sftp.DownloadFile(archivo.FullName, estwr)
-                estwr.Close()
-
-
-                id_upload = CInt(archivo.Name.Split(".")(0))
-                Dim hsh As New Hashtable
-                hash = CreateMD5Sum(carpeta_descarga & archivo.Name)
+                    Using estwr As System.IO.FileStream = File.OpenWrite(Path.Combine(carpeta_descarga, archivo.Name))
+                        sftp.DownloadFile(archivo.FullName, estwr)
+                    End Using
 
 
-                ejecutar_update("UPDATE uploads SET hash = '" & hash & "' WHERE id_upload = " & id_upload)
-                System.IO.File.Delete(carpeta_descarga & archivo.Name)
-            End If
+                    id_upload = CInt(archivo.Name.Split(".")(0))
+                    Dim hsh As New Hashtable
+                    hash = CreateMD5Sum(carpeta_descarga & archivo.Name)
 
-        Next
+
+                    ejecutar_update("UPDATE uploads SET hash = '" & hash & "' WHERE id_upload = " & id_upload)
+                    System.IO.File.Delete(carpeta_descarga & archivo.Name)
+                End If
+
+            Next
+        End Using
     End Sub
 
     Public Function convertir_dato(valor As String, tipo_dato As String) As String
