@@ -648,7 +648,7 @@ Public Class PruebasSubida
     ' D10: la fila de la tabla destino guarda los decimales escritos con coma y la hora y la marca de tiempo enteras.
     <Fact>
     Public Sub D10_TablaDestino_GuardaDecimalesHoraYMarcaDeTiempo()
-        FilaDeTipos("D10")
+        FilaDeTipos("D10") ' crea la tabla si falta
         DatosSubida.Ejecutar("UPDATE gestorDocumental_gestion_upload SET tabla_upload = '" & TablaTipos & "' WHERE id_gestordocumental = " & datos.IdGestor)
         Try
             Dim campos As New Hashtable From {{"codigo", "D10"}, {"importe", "2,5"}, {"peso", "0,75"}, {"hora", "10:30:15"}, {"marca", "2026-12-16 10:30:45"}}
