@@ -518,8 +518,10 @@ Public Class PruebasSubida
         AssertEnEspera(Subida(incompleto)("id_upload"))
 
         Dim mensajes = Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(dtg.Parent, "Bt_subir")))
-        Assert.Equal(2, mensajes.Count)
+        ' El incompleto, que ya espera en la cola, recibe el aviso de la cola.
+        Assert.Equal(4, mensajes.Count)
         Assert.StartsWith("El documento d10_completo.pdfse encuentra gestionado", mensajes(0))
+        Assert.Equal(avisoEnCola, mensajes.Skip(1))
         Assert.Equal(1L, CLng(DatosSubida.Valor("SELECT COUNT(*) FROM " & DatosSubida.TablaDestino & " WHERE id_upload = " & Subida(completo)("id_upload"))))
     End Sub
 
@@ -630,7 +632,7 @@ Public Class PruebasSubida
         AssertEnEspera(Subida(incompleto)("id_upload"))
     End Sub
 
-    ' D10 "añadir documento" y "Subir Documentos": el archivo que ya espera en la cola, con un campo vacío, sigue en espera y se avisa.
+    ' D10 "añadir documento": el archivo elegido que ya espera en la cola, con un campo vacío, sigue en espera y se avisa.
     <Fact>
     Public Sub D10_AnadirDocumento_ElEncoladoIncompletoSigueEnEsperaYSeAvisa()
         Dim ruta = datos.NuevoPdf("d10_encolado.pdf", 1, "d10_encolado")
@@ -640,8 +642,6 @@ Public Class PruebasSubida
         EscribirDelegacion()
         Dialogos.CerrandoMensajes(Sub() Elegir(archivos, "d10_encolado.pdf"))
         Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Boton("bt_añadir_documento"))))
-        AssertEnEspera(idUpload)
-        Assert.Equal(avisoEnCola, Dialogos.CerrandoMensajes(Sub() Pulsar(Control_(Of Button)(Rejilla().Parent, "Bt_subir"))))
         AssertEnEspera(idUpload)
     End Sub
 
