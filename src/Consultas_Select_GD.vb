@@ -5,8 +5,8 @@ Imports System.IO
 Namespace GestorDocumental
 ''' <summary>
 ''' Data access for the document manager. Every method opens its own Conexion and closes it before
-''' returning. Table-returning methods refill and return a DataTable field, so each call empties the
-''' table handed out by the previous call.
+''' returning. Table-returning methods refill and return a DataTable field of their own, so each call
+''' empties the table handed out by the previous call of the same method.
 ''' </summary>
 Public Class Consultas_Select_GD
     Public _auth_id As String
@@ -119,8 +119,11 @@ Public Class Consultas_Select_GD
         Dim data As New MySqlConnector.MySqlDataAdapter(consulta, conect.conexion)
 
         EstructuraTipo.Clear()
-        data.Fill(EstructuraTipo)
-        conect.cerrarConexion()
+        Try
+            data.Fill(EstructuraTipo)
+        Finally
+            conect.cerrarConexion()
+        End Try
         Return EstructuraTipo
 
     End Function
@@ -234,7 +237,7 @@ WHERE e.cod_empleado = " & cod_empleado
         ' last 90 days. Employees with no matching row also pass, because the LEFT JOIN leaves
         ' hc.f_baja NULL.
         Dim consulta As String = "SELECT concat(e.apellidos, ', ', e.nombre, '_', e.cod_empleado) AS nombre, e.cod_empleado as codigo FROM empleados as e
-LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta IN (SELECT max(f_alta) FROM historico_contratos GROUP BY cod_empleado)
+LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND (hc.cod_empleado, hc.f_alta) IN (SELECT cod_empleado, max(f_alta) FROM historico_contratos GROUP BY cod_empleado)
 WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY nombre"
         Dim data As New MySqlConnector.MySqlDataAdapter(consulta, conect.conexion)
 
@@ -314,6 +317,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
 
     End Function
 
+    Private todosModelos As New DataTable
     Public Function GetModelos() As DataTable
         Dim conect As New Conexion
         If conect.isOpen = False Then
@@ -323,12 +327,13 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
         Dim consulta As String = "SELECT m.modelo AS nombre, m.id_modelo as codigo FROM gestorDocumental_modelos as m"
         Dim data As New MySqlConnector.MySqlDataAdapter(consulta, conect.conexion)
 
-        todosDelegaciones.Clear()
-        data.Fill(todosDelegaciones)
+        todosModelos.Clear()
+        data.Fill(todosModelos)
         conect.cerrarConexion()
-        Return todosDelegaciones
+        Return todosModelos
 
     End Function
+    Private todosClientes As New DataTable
     Public Function GetClientes() As DataTable
         Dim conect As New Conexion
         If conect.isOpen = False Then
@@ -338,10 +343,10 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
         Dim consulta As String = "SELECT c.cliente AS nombre, c.id_cliente as codigo FROM clientes as c"
         Dim data As New MySqlConnector.MySqlDataAdapter(consulta, conect.conexion)
 
-        todosDelegaciones.Clear()
-        data.Fill(todosDelegaciones)
+        todosClientes.Clear()
+        data.Fill(todosClientes)
         conect.cerrarConexion()
-        Return todosDelegaciones
+        Return todosClientes
 
     End Function
 
@@ -466,7 +471,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
             marcadores.Add("@p" & i)
         Next
 
-        Dim consulta As String = "SELECT id_empleado, id_upload FROM " & CitarIdentificador(tabla) & " WHERE " & CitarIdentificador(nombre_campo) & " IN (" & String.Join(", ", marcadores) & ")"
+        Dim consulta As String = "SELECT id_empleado, id_upload FROM " & CitarIdentificador(tabla) & " WHERE " & CitarIdentificador(nombre_campo) & " IN (" & If(marcadores.Count = 0, "NULL", String.Join(", ", marcadores)) & ")"
         Dim comando As New MySqlConnector.MySqlCommand(consulta, conect.conexion)
         For i As Integer = 0 To valores.Count - 1
             comando.Parameters.AddWithValue("@p" & i, valores(i))
@@ -474,8 +479,11 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
         Dim data As New MySqlConnector.MySqlDataAdapter(comando)
 
         todosresultados.Clear()
-        data.Fill(todosresultados)
-        conect.cerrarConexion()
+        Try
+            data.Fill(todosresultados)
+        Finally
+            conect.cerrarConexion()
+        End Try
         Return todosresultados
 
     End Function
@@ -543,8 +551,9 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
 
             consultaExisteReferenciacabeceras = "SELECT id_cabecera FROM gestorDocumental_cabeceras WHERE nombre = '" & EscaparTexto(nombre) & "'"
             resultadoConsultaExisteReferenciacabeceras = conect.consulta(consultaExisteReferenciacabeceras)
+            Dim existeCabecera As Boolean = resultadoConsultaExisteReferenciacabeceras.HasRows
             conect.cerrarConexion()
-            If Not resultadoConsultaExisteReferenciacabeceras.HasRows Then
+            If Not existeCabecera Then
 
                 If conect.isOpen = False Then
                     conect.abrirConexion()
@@ -571,7 +580,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
     End Function
 
     ''' <summary>
-    ''' Returns -1 when the header does not exist.
+    ''' Returns -1 when the header does not exist or has no model (id_modelo NULL).
     ''' </summary>
     Public Function ConsultaModeloEnCabecera(ByVal id_cabecera As Integer) As Integer
         Dim modelo As Integer
@@ -590,7 +599,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
             Tabla.Close()
         Else
             While Tabla.Read()
-                modelo = Tabla.Item("id_modelo")
+                modelo = If(IsDBNull(Tabla.Item("id_modelo")), -1, Tabla.Item("id_modelo"))
             End While
             Tabla.Close()
         End If
