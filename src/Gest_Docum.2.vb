@@ -79,6 +79,11 @@ Partial Public Class Gest_Docum
     'Para cargar los datos para el combobox
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
+        If e.Error IsNot Nothing Then
+            MsgBox("Error al realizar el proceso debido a: " & e.Error.Message)
+            Exit Sub
+        End If
+
         ' Setting DataSource raises SelectedIndexChanged, so the handler is detached while binding
         ' and reattached afterwards.
         RemoveHandler ComboBox8.SelectedIndexChanged, AddressOf Me.ComboBox8_SelectedIndexChanged
@@ -206,9 +211,10 @@ Partial Public Class Gest_Docum
         Dim arbol As TreeView = CType(sender, TreeView)
         Dim punto As Point = CType(sender, TreeView).PointToClient(New Point(e.X, e.Y))
         Dim nodo_destino As TreeNode = arbol.GetNodeAt(punto)
-        ' Only recompute when the hovered node changes. Walking up from the target refuses a drop
+        ' Only recompute when the hovered node changes, or when it is the dragged node itself, which
+        ' may already be selected as the drag starts. Walking up from the target refuses a drop
         ' onto the dragged node itself or any of its descendants.
-        If Not (arbol.SelectedNode Is nodo_destino) Then
+        If Not (arbol.SelectedNode Is nodo_destino) OrElse nodo_destino Is e.Data.GetData("System.Windows.Forms.TreeNode") Then
             arbol.SelectedNode = nodo_destino
             Dim nodo_arrastrado As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
             Do Until nodo_destino Is Nothing
@@ -334,7 +340,7 @@ Partial Public Class Gest_Docum
             nuevonodo.Text = sender.Text
             Dim tagnodo As Integer = consultas_cursor_final.GetTagNodo(nuevonodo.Text)
             ' The same type id goes into both Name and Tag. Saving looks the type up again from
-            ' Name.
+            ' Text.
             nuevonodo.Name = tagnodo
             nuevonodo.Tag = tagnodo
 
@@ -389,7 +395,7 @@ Partial Public Class Gest_Docum
             nombre_padre = nodo.Text
             ' IIf evaluates both arguments, so GetTagNodo runs twice. A non-numeric result is
             ' stored as -1.
-            tag_nodo = IIf(IsNumeric(consultas_cursor_final.GetTagNodo(nodo.Name)), consultas_cursor_final.GetTagNodo(nodo.Name), -1)
+            tag_nodo = IIf(IsNumeric(consultas_cursor_final.GetTagNodo(nodo.Text)), consultas_cursor_final.GetTagNodo(nodo.Text), -1)
             ' Roots get parent -1. The returned id must exist before the children are inserted
             ' under it.
             id_padre = consultas_cursor_final.InsertEstructuraCabecera(id_cabecera, tag_nodo, -1, nombre_padre)
@@ -410,8 +416,8 @@ Partial Public Class Gest_Docum
                 ' Only nodes with a numeric type get the prefix. The prefix is whatever
                 ' nombre_ultimo_nodo holds at the time, for example "Juan" & "_" & "DNI" gives
                 ' "Juan_DNI".
-                If IsNumeric(consultas_cursor_final.GetTagNodo(hijo.Name)) Then
-                    tag_nodo = consultas_cursor_final.GetTagNodo(hijo.Name)
+                If IsNumeric(consultas_cursor_final.GetTagNodo(hijo.Text)) Then
+                    tag_nodo = consultas_cursor_final.GetTagNodo(hijo.Text)
                     nombre_hijo = nombre_ultimo_nodo & "_" & hijo.Text
                 Else
                     tag_nodo = -1
