@@ -292,8 +292,9 @@ Partial Public Class Gest_Docum
             End If
 
         Catch ex As Exception
-            ' A failure to create the root folder is only reported, and the export carries on.
+            ' A failure to create the root folder is reported, and the export stops.
             MsgBox("Error al realizar el proceso debido a: " & ex.Message)
+            Exit Sub
         End Try
 
         Dim dir_nodos1 As String
@@ -319,25 +320,26 @@ Partial Public Class Gest_Docum
 
 
                     ' A new SFTP connection is opened for each leaf node exported.
-                    Dim client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
-                    client.Connect()
+                    Using client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+                        client.Connect()
 
-                    Dim items As IEnumerable(Of Sftp.SftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")
-                    Dim result_clientesId As String
+                        Dim items As IEnumerable(Of Sftp.ISftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")
+                        Dim result_clientesId As String
 
-                    For Each f As Sftp.SftpFile In items
-                        ' Remote files are matched by the part of the name before the first dot,
-                        ' e.g. "57.pdf" gives "57".
-                        result_clientesId = f.Name.Split(".")(0)
+                        For Each f As Sftp.ISftpFile In items
+                            ' Remote files are matched by the part of the name before the first dot,
+                            ' e.g. "57.pdf" gives "57".
+                            result_clientesId = f.Name.Split(".")(0)
 
-                        If result_clientesId <> "" Then
-                            If File.Exists(System.IO.Path.Combine(dir_nodos1, "\", nombre_nodo1)) = False Then
-                                Dim stream_resul_File As FileStream = System.IO.File.OpenWrite(System.IO.Path.Combine(dir_nodos1, "\", nombre_nodo1))
-                                client.DownloadFile(f.FullName, stream_resul_File)
-                                stream_resul_File.Close()
+                            If result_clientesId = nombre_nodo1 Then
+                                If File.Exists(System.IO.Path.Combine(dir_raiz, nombre_nodo1)) = False Then
+                                    Using stream_resul_File As FileStream = System.IO.File.OpenWrite(System.IO.Path.Combine(dir_raiz, nombre_nodo1))
+                                        client.DownloadFile(f.FullName, stream_resul_File)
+                                    End Using
+                                End If
                             End If
-                        End If
-                    Next
+                        Next
+                    End Using
 
                 End If
 
@@ -369,42 +371,40 @@ Partial Public Class Gest_Docum
                         My.Computer.FileSystem.CreateDirectory(dir_nodos1)
                     End If
 
-                    For Each nodo_hijos1 As TreeNode In node.Nodes
-
-                        Dim dir_raiz2 As String = dir_raiz1 & "\" & nodo_hijos1.Name
-                        recorrer_nodos_para_guardar(nodo_hijos1, dir_raiz2)
-                    Next
+                    recorrer_nodos_para_guardar(nodo_hijos, dir_nodos1)
 
 
                 Else
                     If nodo_hijos.Text <> "-1" Then
 
-                        Dim client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
-                        client.Connect()
+                        Using client As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
+                            client.Connect()
 
-                        Dim items As IEnumerable(Of Sftp.SftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")
-                        Dim result_clientesId As String
+                            Dim items As IEnumerable(Of Sftp.ISftpFile) = client.ListDirectory("/var/www/html/portalSolvirel/uploads/dnis/")
+                            Dim result_clientesId As String
 
-                        For Each f As Sftp.SftpFile In items
-                            result_clientesId = f.Name.Split(".")(0)
+                            For Each f As Sftp.ISftpFile In items
+                                result_clientesId = f.Name.Split(".")(0)
 
-                            ' Only files whose base name equals this node's upload id are
-                            ' downloaded.
-                            If result_clientesId = nombre_nodo1 Then
+                                ' Only files whose base name equals this node's upload id are
+                                ' downloaded.
+                                If result_clientesId = nombre_nodo1 Then
 
-                                ' Directories are skipped, and so is an id whose PDF already
-                                ' exists. Running the export again therefore does not download it
-                                ' twice, and Rename below does not meet an existing target.
-                                If f.IsDirectory = False And System.IO.File.Exists(System.IO.Path.Combine(dir_raiz1, nombre_nodo1 & ".pdf")) = False Then
-                                    ' The file is saved under its remote name first, then renamed
-                                    ' to the upload id with a .pdf extension.
-                                    Dim stream_resul_File As FileStream = System.IO.File.OpenWrite(dir_raiz1 & "\" & f.Name)
-                                    client.DownloadFile(f.FullName, stream_resul_File)
-                                    stream_resul_File.Close()
-                                    Rename(dir_raiz1 & "\" & f.Name, dir_raiz1 & "\" & nombre_nodo1 & ".pdf")
+                                    ' Directories are skipped, and so is an id whose PDF already
+                                    ' exists. Running the export again therefore does not download it
+                                    ' twice, and Rename below does not meet an existing target.
+                                    If f.IsDirectory = False And System.IO.File.Exists(System.IO.Path.Combine(dir_raiz1, nombre_nodo1 & ".pdf")) = False Then
+                                        ' The file is saved under its remote name first, then renamed
+                                        ' to the upload id with a .pdf extension unless it already
+                                        ' has that name.
+                                        Using stream_resul_File As FileStream = System.IO.File.OpenWrite(dir_raiz1 & "\" & f.Name)
+                                            client.DownloadFile(f.FullName, stream_resul_File)
+                                        End Using
+                                        If f.Name <> nombre_nodo1 & ".pdf" Then Rename(dir_raiz1 & "\" & f.Name, dir_raiz1 & "\" & nombre_nodo1 & ".pdf")
+                                    End If
                                 End If
-                            End If
-                        Next
+                            Next
+                        End Using
 
                     End If
 
