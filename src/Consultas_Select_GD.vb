@@ -114,7 +114,7 @@ Public Class Consultas_Select_GD
 
         ' The subquery is compared with =, so more than one model row with the same name and
         ' client makes MySQL reject the query.
-        Dim consulta As String = "SELECT id_modelo_estructura, id_padre, nombre, id_tipo_fichero FROM gestorDocumental_modelos_estructura WHERE id_modelo = (SELECT id_modelo FROM gestorDocumental_modelos WHERE modelo = 
+        Dim consulta As String = "SELECT id_modelo_estructura, id_padre, nombre, id_tipo_fichero, id_modelo FROM gestorDocumental_modelos_estructura WHERE id_modelo = (SELECT id_modelo FROM gestorDocumental_modelos WHERE modelo = 
 '" & EscaparTexto(modelo) & filtroCliente
         Dim data As New MySqlConnector.MySqlDataAdapter(consulta, conect.conexion)
 

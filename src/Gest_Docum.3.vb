@@ -157,9 +157,9 @@ Partial Public Class Gest_Docum
 
         If Me.modelo <> Nothing And Me.id_cliente <> 0 Then
             EstructuraTipo = Consultas_Select_GD.GetEstructuraTipo(Me.modelo, Me.id_cliente)
-            ' Takes the first row's first column, so GetEstructuraTipo must return at least one
+            ' Takes id_modelo from the first row, so GetEstructuraTipo must return at least one
             ' row. Without a model or a client, id_modelo stays -1.
-            id_modelo = EstructuraTipo.Rows(0)(0)
+            id_modelo = EstructuraTipo.Rows(0)("id_modelo")
         End If
 
         Me.id_cabecera = Consultas_Select_GD.InsertCabecera(Me.ComboBox8.Text, id_modelo)

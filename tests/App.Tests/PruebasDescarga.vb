@@ -75,6 +75,20 @@ Public Class PruebasDescarga
         Assert.Equal(-1, consultas.ConsultaModeloEnCabecera(id))
     End Sub
 
+    ' D16: "Nombre Archivo" con un modelo y un cliente elegidos guarda el id del modelo en la cabecera.
+    <Fact>
+    Public Sub D16_NombreArchivo_GuardaElModeloElegido()
+        Dim idCliente = DatosSubida.Insertar("INSERT INTO clientes (cliente) VALUES (@v)", "Cliente " & sello)
+        Dim idModelo = DatosSubida.Insertar("INSERT INTO gestorDocumental_modelos (modelo, id_cliente) VALUES (@v, " & idCliente & ")", "Modelo " & sello)
+        DatosSubida.Insertar("INSERT INTO gestorDocumental_modelos_estructura (id_modelo, nombre) VALUES (" & idModelo & ", @v)", "Raíz " & sello)
+        Mostrar()
+        GetType(Gest_Docum).GetField("modelo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, "Modelo " & sello)
+        frm.id_cliente = idCliente
+        frm.ComboBox8.Text = "Descarga " & sello
+        Assert.Equal({"Nombre creado"}, Dialogos.CerrandoMensajes(Sub() frm.Button33.PerformClick()))
+        Assert.Equal(idModelo, CInt(DatosSubida.Valor("SELECT id_modelo FROM gestorDocumental_cabeceras WHERE nombre = 'Descarga " & sello & "'")))
+    End Sub
+
     ' D16: soltar un nodo sobre sí mismo, sin pasar antes por otro, no se permite.
     <Fact>
     Public Sub D16_ArrastrarNodoSobreSiMismo_NoSePermite()
