@@ -78,7 +78,6 @@ namespace RelaySmtp
     {
         const string NombreServidor = "smtp.sendgrid.net";
         static int contadorMensajes;
-        static readonly Encoding Bytes = Encoding.Latin1;
 
         readonly TcpClient cliente;
         readonly Configuracion conf;
@@ -103,7 +102,7 @@ namespace RelaySmtp
             {
                 cliente.ReceiveTimeout = 300000;
                 flujo = cliente.GetStream();
-                lector = new StreamReader(flujo, Bytes, false);
+                lector = new StreamReader(flujo, Encoding.Latin1, false);
                 Responder("220 " + NombreServidor + " ESMTP rele sustituto");
                 string linea;
                 while ((linea = lector.ReadLine()) != null)
@@ -146,7 +145,7 @@ namespace RelaySmtp
                     SslStream ssl = new SslStream(flujo, false);
                     ssl.AuthenticateAsServer(certificado, false, false);
                     flujo = ssl;
-                    lector = new StreamReader(flujo, Bytes, false);
+                    lector = new StreamReader(flujo, Encoding.Latin1, false);
                     conTls = true;
                     usuario = null;
                     Reiniciar();
@@ -287,7 +286,7 @@ namespace RelaySmtp
                 + "X-Relay-Remitente: " + remitente + "\r\n"
                 + "X-Relay-Destinatarios: " + string.Join(", ", destinatarios) + "\r\n";
             // Se escribe aparte y se renombra, para que quien lea el buzón nunca vea un mensaje a medias.
-            File.WriteAllText(ruta + ".tmp", sobre + mensaje, Bytes);
+            File.WriteAllText(ruta + ".tmp", sobre + mensaje, Encoding.Latin1);
             File.Move(ruta + ".tmp", ruta);
             Console.WriteLine("Mensaje guardado: " + ruta);
             return ruta;
