@@ -12,7 +12,6 @@ using System.Data.SqlClient;
 using GestorDocumental.Entidades;
 using TokenServices;
 using System.Threading.Tasks;
-using System.ComponentModel.Design;
 using System.Globalization;
 using System.Text.RegularExpressions;
 
@@ -577,7 +576,7 @@ namespace GestorDocumental
 
                 try
                 {
-                    var valida = new System.Net.Mail.MailAddress(correo);
+                    new System.Net.Mail.MailAddress(correo);
                     return correo; 
                 }
                 catch
