@@ -73,7 +73,7 @@ namespace GestorDocumental.Entidades
         public async Task<cls_Respuesta> ObtenerDocumentoporLote(string pm_Ambiente, string pm_IdBiblioteca, string pm_codigoSistema, string pm_CodigoTipoTramite, int pm_IdProceso, string pm_CodigoTramite)
         {
             cls_Respuesta resultado = new cls_Respuesta();
-            VUI_Documento.Micro_serviciosSoap Documento = new VUI_Documento.Micro_serviciosSoapClient();
+            VUI_Documento.Micro_serviciosSoap clienteMicroservicios = new VUI_Documento.Micro_serviciosSoapClient();
             try
             {
 
@@ -121,7 +121,7 @@ namespace GestorDocumental.Entidades
 
                         // Files are attached one at a time. A failure stops the loop, and files
                         // attached earlier stay attached.
-                        var integrarDocumentosResult = Documento.m_IntegrarDocumentos(integrarDocumentosRequest);
+                        var integrarDocumentosResult = clienteMicroservicios.m_IntegrarDocumentos(integrarDocumentosRequest);
                         resultado.CodigoDevolucion=integrarDocumentosResult.m_IntegrarDocumentosResult;
                     }
                     return resultado;
@@ -139,7 +139,7 @@ namespace GestorDocumental.Entidades
             }
             finally
             {
-                ((System.ServiceModel.ICommunicationObject)Documento).Abort();
+                ((System.ServiceModel.ICommunicationObject)clienteMicroservicios).Abort();
             }
 
             return resultado;
