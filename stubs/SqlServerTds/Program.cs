@@ -47,7 +47,7 @@ namespace SqlServerTds
         const byte PaqueteLote = 0x01, PaqueteRpc = 0x03, PaqueteRespuesta = 0x04, PaqueteAtencion = 0x06,
                    PaqueteLogin7 = 0x10, PaquetePrelogin = 0x12;
         const ushort DoneFinal = 0x0000, DoneMas = 0x0001, DoneError = 0x0002, DoneCuenta = 0x0010, DoneAtencion = 0x0020;
-        static readonly byte[] Intercalacion = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
+        internal static readonly byte[] Intercalacion = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
 
         readonly TcpClient cliente;
         readonly NetworkStream flujo;
@@ -409,7 +409,7 @@ namespace SqlServerTds
                 case Clase.Flotante: r.Byte(0x6D); r.Byte(8); break;
                 case Clase.FechaHora: r.Byte(0x6F); r.Byte(8); break;
                 case Clase.Binario: r.Byte(0xA5); r.UShort(maximo ? (ushort)0xFFFF : (ushort)8000); break;
-                default: r.Byte(0xE7); r.UShort(maximo ? (ushort)0xFFFF : (ushort)8000); r.Bytes(new byte[] { 0x09, 0x04, 0xD0, 0x00, 0x34 }); break;
+                default: r.Byte(0xE7); r.UShort(maximo ? (ushort)0xFFFF : (ushort)8000); r.Bytes(Sesion.Intercalacion); break;
             }
             r.BVarChar(nombre);
         }
