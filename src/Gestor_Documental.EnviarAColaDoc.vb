@@ -25,9 +25,6 @@ Partial Public Class Gestor_Documental
 #Region "declaraciones"
 
     Public Sub enviar_documento_a_coladoc_desde_archivo(ByVal hsh_colas As Hashtable)
-        Dim tlp_archivos_enviar_a_coladoc_Ctrls As TableLayoutPanel.ControlCollection
-        Dim dt_archivos_enviar_a_coladoc As DataTable
-
         Dim Ubicacion_origen As Label = New Label
         Dim LstArchivos_enviar_a_coladoc As ListBox = New ListBox
 
@@ -48,7 +45,7 @@ Partial Public Class Gestor_Documental
 
         Dim ruta_archivo, ext As String
         Dim leng As Long
-        Dim hash_archivo, nombre_archivo As String
+        Dim hash_archivo As String
         Dim existe As Boolean
 
         ' The text of the "lb_origen" label is used as the source folder. If that label is
@@ -68,12 +65,10 @@ Partial Public Class Gestor_Documental
         Dim hsh_archivos_carga As New List(Of Hashtable)
         Dim hsh_archivos_existen As New List(Of Hashtable)
 
-        Dim ctrl_registro_existe
         Dim ctrl_upload_existe As Integer
-        Dim id_upload_procesado, id_registro_procesado As Integer
+        Dim id_upload_procesado As Integer
 
         For c = 0 To LstArchivos_enviar_a_coladoc.SelectedItems.Count - 1
-            ruta_archivo = LstArchivos_enviar_a_coladoc.SelectedItems(c)
             ruta_archivo = Path.Combine(desc_lote_carga, LstArchivos_enviar_a_coladoc.SelectedItems(c))
             ' The extension is the text after the last dot, so "C:\a\x.v2.pdf" gives "pdf". A name
             ' with no dot yields the whole path.
@@ -105,22 +100,16 @@ Partial Public Class Gestor_Documental
         ' Files already uploaded are queued before any new file is recorded or sent.
         If hsh_archivos_existen.Count <> 0 Then
             For n = 0 To hsh_archivos_existen.Count - 1
-                Dim Cola_registros As New Hashtable
-                Cola_registros = hsh_archivos_existen(n)
+                Dim Cola_registros As Hashtable = hsh_archivos_existen(n)
 
-                id_registro_procesado = Tabla_coladoc(hsh_colas, Cola_registros)
-
-                id_upload_procesado = 0
-                id_registro_procesado = 0
+                Tabla_coladoc(hsh_colas, Cola_registros)
             Next
         End If
 
 
         If hsh_archivos_carga.Count <> 0 Then
             For n = 0 To hsh_archivos_carga.Count - 1
-                Dim Cola_registros_nuevo As New Hashtable
-                Dim hsh_cola_registros_nuevo As New Hashtable
-                Cola_registros_nuevo = hsh_archivos_carga(n)
+                Dim Cola_registros_nuevo As Hashtable = hsh_archivos_carga(n)
 
                 ' The uploads row is created first. The id returned by the SFTP step then replaces
                 ' it and is the one that gets queued.
@@ -131,7 +120,7 @@ Partial Public Class Gestor_Documental
                 ' The entry is rebuilt from a copy so the table is not changed while it is being
                 ' enumerated. Only an "archivo" key that is already present gets the new upload
                 ' id; other keys are copied unchanged.
-                hsh_cola_registros_nuevo = Cola_registros_nuevo.Clone
+                Dim hsh_cola_registros_nuevo As Hashtable = Cola_registros_nuevo.Clone
 
 
 
@@ -143,24 +132,17 @@ Partial Public Class Gestor_Documental
                     Else : Cola_registros_nuevo.Add(x.Key, x.Value)
                     End If
                 Next
-                id_registro_procesado = Tabla_coladoc(hsh_colas, Cola_registros_nuevo)
+                Tabla_coladoc(hsh_colas, Cola_registros_nuevo)
 
                 id_upload_procesado = 0
-                id_registro_procesado = 0
             Next
         End If
         MsgBox("Proceso concluido")
 
     End Sub
     Public Sub enviar_documento_a_coladoc_desde_cola_seleccionada(ByVal hsh_colas As Hashtable)
-        Dim tlp_archivos_enviar_a_coladoc_Ctrls As TableLayoutPanel.ControlCollection
-        Dim dt_archivos_enviar_a_coladoc As DataTable
-
-        Dim Ubicacion_origen As Label = New Label
         Dim LstCodigo_enviar_a_coladoc As ListBox = New ListBox
         Dim id_coladoc As Integer
-
-        Dim resultado As String
 
         For Each cntrl_envio As Control In Me.ObtenerControles(Of ListBox)(tlp_archivos)
             If cntrl_envio.Name = "LstCola" Then
@@ -173,14 +155,12 @@ Partial Public Class Gestor_Documental
             ' The queue id is the text before the first "<", so "123<...>" gives 123. CInt throws
             ' if that part is not numeric.
             id_coladoc = CInt(LstCodigo_enviar_a_coladoc.SelectedItems(c).ToString.Split("<"c)(0))
-            resultado = update_tabla_gestorDocumental_gestion_upload_cola(id_coladoc, hsh_colas)
+            update_tabla_gestorDocumental_gestion_upload_cola(id_coladoc, hsh_colas)
         Next
         MsgBox("Proceso concluido")
 
     End Sub
     Public Function update_tabla_gestorDocumental_gestion_upload_cola(ByVal id_colaupload As Integer, hsh As Hashtable) As String
-        Dim obj_funciones = Me
-
         Dim cod_empleado, id_delegacion, id_modulo, id_submodulo, id_tipo_fichero As Integer
         ' Keys missing from hsh leave their variable at 0, not -1, so only an explicit -1 becomes
         ' blank below.
@@ -217,14 +197,12 @@ Partial Public Class Gestor_Documental
 
         ' The row whose id_colaupload matches is updated. The caller receives the id it passed in,
         ' not the result of the update.
-        Dim actualizar As Integer = obj_funciones.update_insert_select_tabla(DT, "gestorDocumental_gestion_upload_cola", "id_colaupload", id_colaupload)
+        update_insert_select_tabla(DT, "gestorDocumental_gestion_upload_cola", "id_colaupload", id_colaupload)
         Return id_colaupload
     End Function
 
     Public Sub Ubicar_documento_individual_definitivo(sender As Object, e As EventArgs)
-        Dim hsh_cola As New Hashtable
-
-        hsh_cola = colas_seleccionadas()
+        Dim hsh_cola As Hashtable = colas_seleccionadas()
 
         ' Defaults to 0 here, while the file path above uses -1 when the key is absent.
         Dim id_tipo_fichero As Integer = 0
