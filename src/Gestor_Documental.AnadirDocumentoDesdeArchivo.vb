@@ -93,7 +93,7 @@ Partial Public Class Gestor_Documental
             Dim dt_campos_requeridos As DataTable = consulta_datatable(sql_campos_requeridos)
             For Each fila As Object In dt_campos_requeridos.Rows
 
-                Dim control As New Object
+                Dim control As Object
 
                 For Each btn As Button In ObtenerControles(Of Button)(tlp_gb_campo_requerido)
                     ' The match is by substring, and the first button in enumeration order wins.
@@ -154,8 +154,6 @@ Partial Public Class Gestor_Documental
                 If doc_gestionado(id_upload) Then
                     If MsgBox("El documento " & archivo & "se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                        Dim hsh_campos_comparar As New Hashtable
-
                         '      DEBEMOS OBTENER UN CAMPO PARA COMPARAR EN LA MODIFICACION, (SE PUEDE UTILIZAR EL MISMO QUE SE USA EN LA INSERCCION)
 
                         Dim dt_documentos_existentes_consulta As New DataTable
@@ -172,9 +170,8 @@ Partial Public Class Gestor_Documental
                             Select Case pair.Key
                                 Case "id_tipo_fichero"
 
-                                    Dim dt_buscar_pricipal As New DataTable
-                                    dt_buscar_pricipal = consulta_datatable(consulta_is_principal(-1, pair.Value))
-                                    For Each fila As Object In dt_buscar_pricipal.Rows
+                                    Dim dt_buscar_principal As DataTable = consulta_datatable(consulta_is_principal(-1, pair.Value))
+                                    For Each fila As Object In dt_buscar_principal.Rows
                                         If fila("campo_ver_doc").ToString.Length > 0 Then
                                             campo_compar_modificacion = fila("campo_ver_doc")
                                         Else
@@ -344,25 +341,22 @@ Partial Public Class Gestor_Documental
             ' New and complete: insert into uploads, send to the destination folder, then create
             ' the queue, type and managed rows, in that order.
             For j As Integer = 0 To LstArchivosDestino.Count - 1
-                Dim hsh_row As New Hashtable
+                Dim hsh_row As Hashtable = LstArchivosDestino(j)
                 Dim id_upload As Integer
                 Dim id_coladoc As Integer
                 Dim id_tipo_fichero As Integer
                 Dim id_coladoc_gestionado As Integer
-
-                hsh_row = LstArchivosDestino(j)
 
                 id_upload = tabla_uploads(hsh_row, id_tipo_archivo) 'insert en uploads actualizamos el valor de id_upload
                 id_upload = Subir_archivo_sftp(hsh_row, carpeta_destino, id_upload) 'obtnemos el valor de id_upload, ese metodo no ha cambiado el valor de id_upload, sigue siendo el mismo fichero
 
                 '#creamos la coladoc
 
-                Dim hsh_row_nuevo As New Hashtable
                 ' The clone is enumerated and the original rebuilt, because a Hashtable cannot
                 ' change while it is being enumerated. Afterwards "archivo" holds the id_upload
                 ' instead of the file name, which is what Tabla_coladoc and tabla_tipo_fichero
                 ' receive.
-                hsh_row_nuevo = hsh_row.Clone
+                Dim hsh_row_nuevo As Hashtable = hsh_row.Clone
                 hsh_row.Clear()
 
                 For Each pair As DictionaryEntry In hsh_row_nuevo
@@ -405,8 +399,7 @@ Partial Public Class Gestor_Documental
                 Dim id_tipo_fichero As Integer
                 Dim id_coladoc_gestionado As Integer
 
-                Dim hsh_row As New Hashtable
-                hsh_row = LstArchivos_Actualizados_BD_Eliminados(i)
+                Dim hsh_row As Hashtable = LstArchivos_Actualizados_BD_Eliminados(i)
 
                 id_coladoc = Tabla_coladoc(hsh_colas, hsh_row) 'creamos la tabla coladoc
                 id_tipo_fichero = tabla_tipo_fichero(hsh_row, id_tipo_archivo) 'creamos la tabla tipo_fichero
@@ -414,7 +407,6 @@ Partial Public Class Gestor_Documental
                     id_coladoc_gestionado = tabla_coladoc_gestionado(id_coladoc)
                 End If
 
-                Dim id_upload As Integer = 0
                 id_coladoc = 0
                 id_tipo_fichero = 0
                 id_coladoc_gestionado = 0
@@ -426,8 +418,7 @@ Partial Public Class Gestor_Documental
 
         If LstArchivosExistentes_Cola_destino.Count <> 0 Then
             For l As Integer = 0 To LstArchivosExistentes_Cola_destino.Count - 1
-                Dim hsh_row As New Hashtable
-                hsh_row = LstArchivosExistentes_Cola_destino(l)
+                Dim hsh_row As Hashtable = LstArchivosExistentes_Cola_destino(l)
                 Dim detalle As Integer
                 Dim id_upload As Integer = 0
 
@@ -466,11 +457,9 @@ Partial Public Class Gestor_Documental
         ' the active one.
         If LstArchivosExistentes_Cola_Gestionados_pendiente.Count <> 0 Then
             For k As Integer = 0 To LstArchivosExistentes_Cola_Gestionados_pendiente.Count - 1
-                Dim hsh_row As New Hashtable
-                hsh_row = LstArchivosExistentes_Cola_Gestionados_pendiente(k)
+                Dim hsh_row As Hashtable = LstArchivosExistentes_Cola_Gestionados_pendiente(k)
 
                 Dim id_colaDoc As Integer
-                Dim id_upload As Integer
                 Dim id_tipo_fichero As Integer
                 Dim detalle As Integer
 
@@ -484,7 +473,6 @@ Partial Public Class Gestor_Documental
                     detalle = cambiar_de_directorio_sftp(hsh_row, carpeta_destino)
                 End If
 
-                id_upload = 0
                 id_colaDoc = 0
                 id_tipo_fichero = 0
                 detalle = 0
@@ -496,17 +484,9 @@ Partial Public Class Gestor_Documental
             ' Incomplete with an active queue row: only a new queue row is created. There is no
             ' type row and no move.
             For k As Integer = 0 To LstArchivosExistentes_Cola_pendiente.Count - 1
-                Dim hsh_row As New Hashtable
-                hsh_row = LstArchivosExistentes_Cola_pendiente(k)
+                Dim hsh_row As Hashtable = LstArchivosExistentes_Cola_pendiente(k)
 
-                Dim id_colaDoc As Integer
-                Dim id_upload As Integer
-                Dim id_tipo_fichero As Integer
-
-                id_colaDoc = Tabla_coladoc(hsh_colas, hsh_row)
-                id_upload = 0
-                id_colaDoc = 0
-                id_tipo_fichero = 0
+                Tabla_coladoc(hsh_colas, hsh_row)
             Next
         End If
 
@@ -514,17 +494,9 @@ Partial Public Class Gestor_Documental
         If lsArchivos_Actualizados_BD.Count <> 0 Then
             ' Incomplete without a queue row: likewise, only a new queue row is created.
             For k As Integer = 0 To lsArchivos_Actualizados_BD.Count - 1
-                Dim hsh_row As New Hashtable
-                hsh_row = lsArchivos_Actualizados_BD(k)
+                Dim hsh_row As Hashtable = lsArchivos_Actualizados_BD(k)
 
-                Dim id_colaDoc As Integer
-                Dim id_upload As Integer
-                Dim id_tipo_fichero As Integer
-
-                id_colaDoc = Tabla_coladoc(hsh_colas, hsh_row)
-                id_upload = 0
-                id_colaDoc = 0
-                id_tipo_fichero = 0
+                Tabla_coladoc(hsh_colas, hsh_row)
             Next
         End If
 
@@ -534,11 +506,8 @@ Partial Public Class Gestor_Documental
             ' queue row. No type or managed row is written.
             For j As Integer = 0 To LstArchivosPDF.Count - 1
                 Dim id_upload As Integer
-                Dim id_coladoc As Integer
-                Dim id_tipo_fichero As Integer
 
-                Dim hsh_row As New Hashtable
-                hsh_row = LstArchivosPDF(j)
+                Dim hsh_row As Hashtable = LstArchivosPDF(j)
 
                 id_upload = tabla_uploads(hsh_row, id_tipo_archivo) 'insert en uploads actualizamos el valor de id_upload
                 ' The pending folder is a fixed remote path, independent of tb_ruta.
@@ -546,8 +515,7 @@ Partial Public Class Gestor_Documental
 
                 '#creamos la coladoc
 
-                Dim hsh_row_nuevo As New Hashtable
-                hsh_row_nuevo = hsh_row.Clone
+                Dim hsh_row_nuevo As Hashtable = hsh_row.Clone
                 hsh_row.Clear()
 
                 For Each pair As DictionaryEntry In hsh_row_nuevo
@@ -559,10 +527,8 @@ Partial Public Class Gestor_Documental
                     End Select
 
                 Next
-                id_coladoc = Tabla_coladoc(hsh_colas, hsh_row) 'creamos la tabla coladoc
+                Tabla_coladoc(hsh_colas, hsh_row) 'creamos la tabla coladoc
                 id_upload = 0
-                id_coladoc = 0
-                id_tipo_fichero = 0
 
             Next
         End If
