@@ -42,7 +42,7 @@ Partial Public Class Gestor_Documental
             ' A row whose queue entry was managed or reassigned after the list was loaded is no
             ' longer pending, and is skipped.
             If consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload") = "" Then Continue For
-            id_upload = CInt((consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload")))
+            id_upload = CInt(consulta_string(consulta_id_upload_en_cola(id_colaupload), "id_upload"))
             Dim extension As String = consulta_string("SELECT extension FROM uploads WHERE id_upload = " & id_upload, "extension")
             'DISTRIBUCION
             'Busqueda en cola de gestionados en el destino
@@ -94,8 +94,7 @@ Partial Public Class Gestor_Documental
         Next
         If lst_cola_gestionar.Count <> 0 Then
             For cola_a_gestionar As Integer = 0 To lst_cola_gestionar.Count - 1
-                Dim hsh_gestionar As New Hashtable
-                hsh_gestionar = lst_cola_gestionar(cola_a_gestionar)
+                Dim hsh_gestionar As Hashtable = lst_cola_gestionar(cola_a_gestionar)
                 Dim id_tabla_cola As Integer
                 For Each archivo_gestiona_archivo As DictionaryEntry In hsh_gestionar
                     If archivo_gestiona_archivo.Key = "archivo" Then id_upload = archivo_gestiona_archivo.Value
@@ -125,8 +124,7 @@ Partial Public Class Gestor_Documental
             ' registers the file again and moves it.
             For archivo_gestion_completo_existente As Integer = 0 To lst_cola_gestionado.Count - 1
                 If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    Dim hsh_gestionado As New Hashtable
-                    hsh_gestionado = lst_cola_gestionado(archivo_gestion_completo_existente)
+                    Dim hsh_gestionado As Hashtable = lst_cola_gestionado(archivo_gestion_completo_existente)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_gestionado)
                     id_tablas = tabla_tipo_fichero(hsh_gestionado, id_tipo_archivo)
                     Dim id_tabla_cola As Integer
@@ -148,8 +146,7 @@ Partial Public Class Gestor_Documental
             ' Tabla_coladoc runs for them; there is no type-table lookup and no remote move.
             If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 For cola_gestionando As Integer = 0 To lst_cola_gestionando.Count - 1
-                    Dim hsh_gestionando As New Hashtable
-                    hsh_gestionando = lst_cola_gestionando(cola_gestionando)
+                    Dim hsh_gestionando As Hashtable = lst_cola_gestionando(cola_gestionando)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_gestionando)
                     id_upload = Nothing
                     id_colaupload = Nothing
@@ -169,8 +166,7 @@ Partial Public Class Gestor_Documental
     End Sub
 
     Public Sub Ubicar_documento_definitivo(sender As Object, e As EventArgs)
-        Dim hsh_colas As New Hashtable
-        hsh_colas = colas_seleccionadas()
+        Dim hsh_colas As Hashtable = colas_seleccionadas()
         Dim id_tipo_archivo As Integer = 0
         For Each dto_items_archivos_a_trabajar As DictionaryEntry In hsh_colas
             ' id_tipo_archivo stays 0 when the selection has no "id_tipo_fichero" key.
