@@ -140,7 +140,6 @@ Partial Public Class Gestor_Documental
                     ' this run.
                     If MsgBox("El documento " & nom_doc & "se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                        Dim hsh_cps_multidoc As Hashtable = New Hashtable
                         Dim dtb_multidoc As DataTable = New DataTable
 
                         Dim str_qry_multidoc As String = ""
@@ -309,8 +308,7 @@ Partial Public Class Gestor_Documental
             ' row. The queue row is marked as managed only when tabla_tipo_fichero does not return
             ' -1.
             For i = 0 To hshArchivos_subir.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshArchivos_subir.Item(i)
+                Dim archivos_hsh As Hashtable = hshArchivos_subir.Item(i)
                 'Recupero el IdUplaod del nuevo archivo
                 idupload = tabla_uploads(archivos_hsh, id_tipo_archivo)
 
@@ -318,13 +316,11 @@ Partial Public Class Gestor_Documental
                 idupload = Subir_archivo_sftp(archivos_hsh, ruta_destino, idupload)
 
                 'Paso el nuevo idUplaod
-                Dim columna As Integer
                 ' Hashtable cannot be changed while it is being enumerated, so the loop walks a
                 ' clone and refills the cleared original, putting the upload id under "archivo" in
                 ' place of the file name. archivos_hsh is the same object stored in
                 ' hshArchivos_subir, so that list entry changes as well.
-                Dim clon_hash_archivos_cola As Hashtable = New Hashtable
-                clon_hash_archivos_cola = archivos_hsh.Clone
+                Dim clon_hash_archivos_cola As Hashtable = archivos_hsh.Clone
                 archivos_hsh.Clear()
                 For Each hsh_cps_upload As DictionaryEntry In clon_hash_archivos_cola
                     If hsh_cps_upload.Key = "archivo" Then
@@ -339,7 +335,7 @@ Partial Public Class Gestor_Documental
                 id_tipo_fichero = tabla_tipo_fichero(archivos_hsh, id_tipo_archivo)
 
                 If id_tipo_fichero <> -1 Then
-                    columna = tabla_coladoc_gestionado(id_colaupload)
+                    tabla_coladoc_gestionado(id_colaupload)
                 End If
 
                 ' Assigning Nothing to an Integer sets it to 0, so no id from one file carries
@@ -347,7 +343,6 @@ Partial Public Class Gestor_Documental
                 idupload = Nothing
                 id_colaupload = Nothing
                 id_tipo_fichero = Nothing
-                columna = Nothing
 
             Next
         End If
@@ -355,22 +350,18 @@ Partial Public Class Gestor_Documental
         'Actualizar archivos que están en la cola y gestionan uplaod y cola en el destino
         If hshFicheros_gestionar.Count <> 0 Then
             For i = 0 To hshFicheros_gestionar.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshFicheros_gestionar.Item(i)
-
-                Dim columna As Integer
+                Dim archivos_hsh As Hashtable = hshFicheros_gestionar.Item(i)
 
                 id_colaupload = Tabla_coladoc(hsh_colas, archivos_hsh)
                 id_tipo_fichero = tabla_tipo_fichero(archivos_hsh, id_tipo_archivo)
 
                 If id_tipo_fichero <> -1 Then
-                    columna = tabla_coladoc_gestionado(id_colaupload)
+                    tabla_coladoc_gestionado(id_colaupload)
                 End If
 
                 idupload = Nothing
                 id_colaupload = Nothing
                 id_tipo_fichero = Nothing
-                columna = Nothing
 
             Next
         End If
@@ -379,10 +370,7 @@ Partial Public Class Gestor_Documental
         'Actualizar archivos que están en la cola y se gestionan los datos del cola en el destino
         If hshFicheros_error.Count <> 0 Then
             For i = 0 To hshFicheros_error.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshFicheros_error.Item(i)
-
-                Dim columna As Integer
+                Dim archivos_hsh As Hashtable = hshFicheros_error.Item(i)
 
                 For Each hsh_elm As DictionaryEntry In archivos_hsh
                     If hsh_elm.Key = "archivo" Then
@@ -397,19 +385,18 @@ Partial Public Class Gestor_Documental
                 id_tipo_fichero = tabla_tipo_fichero(archivos_hsh, id_tipo_archivo)
 
                 If id_tipo_fichero <> -1 Then
-                    columna = tabla_coladoc_gestionado(id_colaupload)
+                    tabla_coladoc_gestionado(id_colaupload)
                 End If
 
                 ' The file is moved on the server only after the queue row has been marked, and
                 ' under the same -1 check.
                 If id_tipo_fichero <> -1 Then
-                    columna = cambiar_de_directorio_sftp(archivos_hsh, ruta_destino)
+                    cambiar_de_directorio_sftp(archivos_hsh, ruta_destino)
                 End If
 
                 idupload = Nothing
                 id_colaupload = Nothing
                 id_tipo_fichero = Nothing
-                columna = Nothing
 
             Next
         End If
@@ -418,26 +405,22 @@ Partial Public Class Gestor_Documental
         'Actualizar archivos en la cola y mover a la cola de errores. Que no han sido gestionados por el campo es obligatorio manualmente vacio
         If hshFicheros_movimiento.Count <> 0 Then
             For i = 0 To hshFicheros_movimiento.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshFicheros_movimiento.Item(i)
-
-                Dim columna As Integer
+                Dim archivos_hsh As Hashtable = hshFicheros_movimiento.Item(i)
 
                 id_colaupload = Tabla_coladoc(hsh_colas, archivos_hsh)
                 id_tipo_fichero = tabla_tipo_fichero(archivos_hsh, id_tipo_archivo)
 
                 If id_tipo_fichero <> -1 Then
-                    columna = tabla_coladoc_gestionado(id_colaupload)
+                    tabla_coladoc_gestionado(id_colaupload)
                 End If
 
                 If id_tipo_fichero <> -1 Then
-                    columna = cambiar_de_directorio_sftp(archivos_hsh, ruta_destino)
+                    cambiar_de_directorio_sftp(archivos_hsh, ruta_destino)
                 End If
 
                 idupload = Nothing
                 id_colaupload = Nothing
                 id_tipo_fichero = Nothing
-                columna = Nothing
 
             Next
         End If
@@ -446,8 +429,7 @@ Partial Public Class Gestor_Documental
         'Actualizar archivos en la cola y mover a la cola de errores. Que no han sido gestionados por el campo es obligatorio manualmente vacio
         If hshArchivos_movimiento.Count <> 0 Then
             For i = 0 To hshArchivos_movimiento.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshArchivos_movimiento.Item(i)
+                Dim archivos_hsh As Hashtable = hshArchivos_movimiento.Item(i)
                 ' These lists only create the queue row. They neither mark it as managed nor move
                 ' the file.
                 id_colaupload = Tabla_coladoc(hsh_colas, archivos_hsh)
@@ -464,8 +446,7 @@ Partial Public Class Gestor_Documental
         'Actualizar archivos en la cola y mover a la cola de errores. Que no han sido gestionados por el campo es obligatorio manualmente vacio
         If hshArchivos_gestionar.Count <> 0 Then
             For i = 0 To hshArchivos_gestionar.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshArchivos_gestionar.Item(i)
+                Dim archivos_hsh As Hashtable = hshArchivos_gestionar.Item(i)
                 id_colaupload = Tabla_coladoc(hsh_colas, archivos_hsh)
 
                 idupload = Nothing
@@ -479,14 +460,12 @@ Partial Public Class Gestor_Documental
         'Insertar en uploads y cola archivos que no están en la taba uplaods ni en la tabla cola 
         If hshFicheros_subir.Count <> 0 Then
             For i = 0 To hshFicheros_subir.Count - 1
-                Dim archivos_hsh As Hashtable = New Hashtable
-                archivos_hsh = hshFicheros_subir.Item(i)
+                Dim archivos_hsh As Hashtable = hshFicheros_subir.Item(i)
                 idupload = tabla_uploads(archivos_hsh, id_tipo_archivo)
                 'no tiene tipo_fichero + cola_docgestionado(es imprescindible haber creado previamente la cola) + ver que no esta gestionado.
                 idupload = Subir_archivo_sftp(archivos_hsh, "/var/www/html/portalSolvirel/uploads/cola_pendientes", idupload)
 
-                Dim clon_hash_archivos_cola As Hashtable = New Hashtable
-                clon_hash_archivos_cola = archivos_hsh.Clone
+                Dim clon_hash_archivos_cola As Hashtable = archivos_hsh.Clone
                 archivos_hsh.Clear()
                 For Each hsh_cps_upload As DictionaryEntry In clon_hash_archivos_cola
                     If hsh_cps_upload.Key = "archivo" Then
