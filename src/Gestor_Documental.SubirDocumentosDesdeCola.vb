@@ -82,9 +82,7 @@ Partial Public Class Gestor_Documental
 
 
         If Not Lista_estaciones_coladoc_cola.Count = 0 Then
-            Dim error_sftp As Integer
             For j As Integer = 0 To Lista_estaciones_coladoc_cola.Count - 1
-                hsh_row = New Hashtable
                 hsh_row = Lista_estaciones_coladoc_cola(j)
                 For Each valor_hsh As DictionaryEntry In hsh_row
                     If valor_hsh.Key = "archivo" Then
@@ -95,15 +93,14 @@ Partial Public Class Gestor_Documental
                 cont_pro = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
 
                 If Not cont_pro = -1 Then
-                    error_sftp = tabla_coladoc_gestionado(id_colaupload)
+                    tabla_coladoc_gestionado(id_colaupload)
                 End If
                 If Not cont_pro = -1 Then
-                    error_sftp = cambiar_de_directorio_sftp(hsh_row, ruta_destino)
+                    cambiar_de_directorio_sftp(hsh_row, ruta_destino)
                 End If
                 id_upload = 0
                 id_colaupload = 0
                 cont_pro = 0
-                error_sftp = 0
             Next
         End If
 
@@ -111,28 +108,24 @@ Partial Public Class Gestor_Documental
         If Not lista_estaciones_coladoc_archivo_y_cola.Count = 0 Then
             For j As Integer = 0 To lista_estaciones_coladoc_archivo_y_cola.Count - 1
                 If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    hsh_row = New Hashtable
                     hsh_row = lista_estaciones_coladoc_archivo_y_cola(j)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_row)
                     cont_pro = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
-                    Dim error_sftp As Integer
                     If Not cont_pro = -1 Then
-                        error_sftp = tabla_coladoc_gestionado(id_colaupload)
+                        tabla_coladoc_gestionado(id_colaupload)
                     End If
                     If Not cont_pro = -1 Then
-                        error_sftp = cambiar_de_directorio_sftp(hsh_row, ruta_destino)
+                        cambiar_de_directorio_sftp(hsh_row, ruta_destino)
                     End If
                     id_upload = 0
                     id_colaupload = 0
                     cont_pro = 0
-                    error_sftp = 0
                 End If
             Next
         End If
         If Not LISTA_ESTACIONES_COLADOC_PRO.Count = 0 Then
             If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 For j As Integer = 0 To LISTA_ESTACIONES_COLADOC_PRO.Count - 1
-                    hsh_row = New Hashtable
                     hsh_row = LISTA_ESTACIONES_COLADOC_PRO(j)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_row)
                     id_upload = 0
@@ -290,8 +283,7 @@ Partial Public Class Gestor_Documental
 
         pro = registro_tabla_upload_personalizada(id_colaupload, hsh_row, id_tipo_archivo)
 
-        Dim id_colaupload_act As Integer
-        id_colaupload_act = update_tabla_uploads_poner_tipo_fichero(id_colaupload, id_tipo_archivo)
+        update_tabla_uploads_poner_tipo_fichero(id_colaupload, id_tipo_archivo)
 
         Return pro
     End Function
