@@ -26,12 +26,12 @@ Partial Public Class Gestor_Documental
         Dim hsh_row As Hashtable
         Dim id_upload As Integer
         Dim id_colaupload As Integer
-        Dim cont_pro As Integer
+        Dim id_tipo_fichero As Integer
 
-        Dim LISTA_ESTACIONES_COLADOC_PRO As List(Of Hashtable) = New List(Of Hashtable)
-        Dim LISTA_ESTACIONES_COLAPRO As List(Of Hashtable) = New List(Of Hashtable)
-        Dim lista_estaciones_coladoc_archivo_y_cola As List(Of Hashtable) = New List(Of Hashtable)
-        Dim Lista_estaciones_coladoc_cola As List(Of Hashtable) = New List(Of Hashtable)
+        Dim lst_cola_gestionando As List(Of Hashtable) = New List(Of Hashtable)
+        Dim lst_cola_gestionar_incompleta As List(Of Hashtable) = New List(Of Hashtable)
+        Dim lst_cola_gestionado As List(Of Hashtable) = New List(Of Hashtable)
+        Dim lst_cola_gestionar As List(Of Hashtable) = New List(Of Hashtable)
 
         Dim extension As String
         For c As Integer = 0 To dtg_multiple.Rows.Count - 1
@@ -53,12 +53,12 @@ Partial Public Class Gestor_Documental
                         Dim hsh_pro As Hashtable = New Hashtable
                         hsh_pro.Add("archivo", id_upload)
                         hsh_pro.Add("hsh_row", hsh_row_imp)
-                        LISTA_ESTACIONES_COLADOC_PRO.Add(hsh_pro)
+                        lst_cola_gestionando.Add(hsh_pro)
                     Else
                         Dim hsh_pro As Hashtable = New Hashtable
                         hsh_pro.Add("archivo", id_upload)
                         hsh_pro.Add("hsh_row", hsh_row_imp)
-                        lista_estaciones_coladoc_archivo_y_cola.Add(hsh_pro)
+                        lst_cola_gestionado.Add(hsh_pro)
                     End If
                 End If
             Else
@@ -68,75 +68,75 @@ Partial Public Class Gestor_Documental
                         hsh_pro.Add("archivo", id_upload)
                         hsh_pro.Add("hsh_row", hsh_row_imp)
                         hsh_pro.Add("extension", extension)
-                        LISTA_ESTACIONES_COLAPRO.Add(hsh_pro)
+                        lst_cola_gestionar_incompleta.Add(hsh_pro)
                     Else
                         Dim hsh_pro As Hashtable = New Hashtable
                         hsh_pro.Add("archivo", id_upload)
                         hsh_pro.Add("hsh_row", hsh_row_imp)
                         hsh_pro.Add("extension", extension)
-                        Lista_estaciones_coladoc_cola.Add(hsh_pro)
+                        lst_cola_gestionar.Add(hsh_pro)
                     End If
                 End If
             End If
         Next
 
 
-        If Not Lista_estaciones_coladoc_cola.Count = 0 Then
-            For j As Integer = 0 To Lista_estaciones_coladoc_cola.Count - 1
-                hsh_row = Lista_estaciones_coladoc_cola(j)
+        If Not lst_cola_gestionar.Count = 0 Then
+            For j As Integer = 0 To lst_cola_gestionar.Count - 1
+                hsh_row = lst_cola_gestionar(j)
                 For Each valor_hsh As DictionaryEntry In hsh_row
                     If valor_hsh.Key = "archivo" Then
                         id_upload = valor_hsh.Value
                     End If
                 Next
                 id_colaupload = consulta_string("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE (f_eliminar IS NULL AND f_gestionar IS NULL) AND id_upload = " & id_upload, "id_colaupload")
-                cont_pro = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
+                id_tipo_fichero = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
 
-                If Not cont_pro = -1 Then
+                If Not id_tipo_fichero = -1 Then
                     tabla_coladoc_gestionado(id_colaupload)
                 End If
-                If Not cont_pro = -1 Then
+                If Not id_tipo_fichero = -1 Then
                     cambiar_de_directorio_sftp(hsh_row, ruta_destino)
                 End If
                 id_upload = 0
                 id_colaupload = 0
-                cont_pro = 0
+                id_tipo_fichero = 0
             Next
         End If
 
 
-        If Not lista_estaciones_coladoc_archivo_y_cola.Count = 0 Then
-            For j As Integer = 0 To lista_estaciones_coladoc_archivo_y_cola.Count - 1
+        If Not lst_cola_gestionado.Count = 0 Then
+            For j As Integer = 0 To lst_cola_gestionado.Count - 1
                 If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    hsh_row = lista_estaciones_coladoc_archivo_y_cola(j)
+                    hsh_row = lst_cola_gestionado(j)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_row)
-                    cont_pro = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
-                    If Not cont_pro = -1 Then
+                    id_tipo_fichero = tabla_tipo_fichero(hsh_row, id_tipo_archivo)
+                    If Not id_tipo_fichero = -1 Then
                         tabla_coladoc_gestionado(id_colaupload)
                     End If
-                    If Not cont_pro = -1 Then
+                    If Not id_tipo_fichero = -1 Then
                         cambiar_de_directorio_sftp(hsh_row, ruta_destino)
                     End If
                     id_upload = 0
                     id_colaupload = 0
-                    cont_pro = 0
+                    id_tipo_fichero = 0
                 End If
             Next
         End If
-        If Not LISTA_ESTACIONES_COLADOC_PRO.Count = 0 Then
+        If Not lst_cola_gestionando.Count = 0 Then
             If MsgBox("El documento se encuentra gestionado y regirstrado en la tabla destino, desea volver a registrarlo en otro registro de la tabla destino?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                For j As Integer = 0 To LISTA_ESTACIONES_COLADOC_PRO.Count - 1
-                    hsh_row = LISTA_ESTACIONES_COLADOC_PRO(j)
+                For j As Integer = 0 To lst_cola_gestionando.Count - 1
+                    hsh_row = lst_cola_gestionando(j)
                     id_colaupload = Tabla_coladoc(hsh_colas, hsh_row)
                     id_upload = 0
                     id_colaupload = 0
-                    cont_pro = 0
+                    id_tipo_fichero = 0
                 Next
             End If
         End If
-        If Not LISTA_ESTACIONES_COLAPRO.Count = 0 Then
-            For j As Integer = 0 To LISTA_ESTACIONES_COLAPRO.Count - 1
-                id_colaupload = Tabla_coladoc(hsh_colas, LISTA_ESTACIONES_COLAPRO(j))
+        If Not lst_cola_gestionar_incompleta.Count = 0 Then
+            For j As Integer = 0 To lst_cola_gestionar_incompleta.Count - 1
+                id_colaupload = Tabla_coladoc(hsh_colas, lst_cola_gestionar_incompleta(j))
             Next
         End If
 
