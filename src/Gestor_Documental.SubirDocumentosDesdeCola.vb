@@ -144,7 +144,7 @@ Partial Public Class Gestor_Documental
     End Sub
 
     Public Function tabla_uploads(ByVal lect_hsh As Hashtable, ByVal id_tipo_archivo As Integer) As Integer
-        Dim pro As Integer
+        Dim id_upload As Integer
         Dim ruta As String = ""
         Dim tam As Long
         Dim hash As String = ""
@@ -158,9 +158,9 @@ Partial Public Class Gestor_Documental
             End If
         Next
 
-        pro = Registro_tabla_uploads(ruta, id_tipo_archivo, tam, hash)
+        id_upload = Registro_tabla_uploads(ruta, id_tipo_archivo, tam, hash)
 
-        Return pro
+        Return id_upload
     End Function
 
     Public Function Registro_tabla_uploads(ruta As String, id_tipo_fichero As Integer, tam_bytes As Integer, hash As String) As Integer
@@ -176,8 +176,8 @@ Partial Public Class Gestor_Documental
         Dim sql_ins As String = "INSERT INTO uploads (nombre_fichero, extension, id_estado, id_empleado_upload, fh_upload, tam_bytes, hash" & link_tipo_fichero & ") " &
                                 "VALUES ('" & nombre_archivo.Replace("\", "\\").Replace("'", "''") & "', '" & extension.Replace("\", "\\").Replace("'", "''") & "', 3, " & _auth_id & ", Now(), " & tam_bytes & ", '" & hash.Replace("\", "\\").Replace("'", "''") & "'" & vbCrLf & values_tipo_fichero & ")"
 
-        Dim pro As Integer = ejecutar_insert(sql_ins)
-        Return pro
+        Dim id_upload As Integer = ejecutar_insert(sql_ins)
+        Return id_upload
     End Function
     Public Function Subir_archivo_sftp(ByVal lect_hsh As Hashtable, ByVal ruta_destino As String, id_upload As Integer) As Integer
 
@@ -220,10 +220,10 @@ Partial Public Class Gestor_Documental
             End If
         Next
 
-        Dim pro As Integer
-        pro = registro_tabla_gestorDocumental_gestion_upload_cola(id_upload, hsh)
+        Dim id_colaupload As Integer
+        id_colaupload = registro_tabla_gestorDocumental_gestion_upload_cola(id_upload, hsh)
 
-        Return pro
+        Return id_colaupload
     End Function
 
 
@@ -268,7 +268,7 @@ Partial Public Class Gestor_Documental
     End Function
 
     Public Function tabla_tipo_fichero(lect_hsh As Hashtable, id_tipo_archivo As Integer) As Integer
-        Dim id_colaupload As String = ""
+        Dim id_upload As String = ""
 
 
         Dim hsh_row As Hashtable = New Hashtable
@@ -276,16 +276,16 @@ Partial Public Class Gestor_Documental
             If valor_hsh.Key = "hsh_row" Then
                 hsh_row = valor_hsh.Value
             ElseIf valor_hsh.Key = "archivo" Then
-                id_colaupload = valor_hsh.Value
+                id_upload = valor_hsh.Value
             End If
         Next
-        Dim pro As Integer
+        Dim registro As Integer
 
-        pro = registro_tabla_upload_personalizada(id_colaupload, hsh_row, id_tipo_archivo)
+        registro = registro_tabla_upload_personalizada(id_upload, hsh_row, id_tipo_archivo)
 
-        update_tabla_uploads_poner_tipo_fichero(id_colaupload, id_tipo_archivo)
+        update_tabla_uploads_poner_tipo_fichero(id_upload, id_tipo_archivo)
 
-        Return pro
+        Return registro
     End Function
 
 End Class
