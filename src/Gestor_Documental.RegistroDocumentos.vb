@@ -17,11 +17,9 @@ Partial Public Class Gestor_Documental
 
     Public Function registro_tabla_upload_personalizada(id_upload As Integer, hsh As Hashtable, id_tipo_archivo As Integer) As Integer
         'tabla de gestor documental gestion de uploads
-        Dim registro As New Integer
-        registro = -1
+        Dim registro As Integer = -1
 
-        Dim hsh_ As New Hashtable
-        hsh_ = consulta_id_gestordocumental(id_tipo_archivo)
+        Dim hsh_ As Hashtable = consulta_id_gestordocumental(id_tipo_archivo)
 
 
         Dim id_gestordocumental As Integer
@@ -44,7 +42,7 @@ Partial Public Class Gestor_Documental
 
         'consulta que saca los nombres de las columnas
         Dim sql As String
-        Dim dt As New DataTable
+        Dim dt As DataTable
         sql = "SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='intranet' and not IS_GENERATED = 'ALWAYS' and not COLUMN_KEY = 'PRI' and TABLE_NAME = '" & tabla_upload & "'"
         dt = consulta_datatable(sql)
 
@@ -172,9 +170,7 @@ Partial Public Class Gestor_Documental
     End Function
 
     Public Function tabla_coladoc_gestionado(id_colaupload As Integer) As Integer
-        Dim registro As Integer = -1
-
-        registro = registro_gestionado_tabla_gestorDocumental_gestion_upload_cola(id_colaupload)
+        Dim registro As Integer = registro_gestionado_tabla_gestorDocumental_gestion_upload_cola(id_colaupload)
 
         Return registro
     End Function
@@ -224,7 +220,6 @@ Partial Public Class Gestor_Documental
         Dim id_upload As Integer
         Dim hash As String
 
-        Dim y As New List(Of Hashtable)
         Using sftp As New SftpClient(My.Settings.ServidorSftp, 222, "usuario_sftp", My.Settings.ClaveSftp)
 
             sftp.Connect()
@@ -242,7 +237,6 @@ Partial Public Class Gestor_Documental
 
 
                     id_upload = CInt(archivo.Name.Split(".")(0))
-                    Dim hsh As New Hashtable
                     hash = CreateMD5Sum(carpeta_descarga & archivo.Name)
 
 
