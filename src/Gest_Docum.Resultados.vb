@@ -9,11 +9,6 @@ Namespace GestorDocumental
 Partial Public Class Gest_Docum
     Inherits System.Windows.Forms.Form
 
-    'Requerido por el Diseñador de Windows Forms
-
-    'variables ProgressBar
-
-
 #Region "CREAR CABECERA Y ELEMENTOS DENTRO DE LA CABECERA"
 
     ''' <summary>

@@ -6,10 +6,6 @@ Namespace GestorDocumental
 Partial Public Class Gest_Docum
     Inherits System.Windows.Forms.Form
 
-    ' ════════════════════════════════════════════════════════════════
-    '  CAMPOS COMPARTIDOS ENTRE ARCHIVOS PARCIALES
-    ' ════════════════════════════════════════════════════════════════
-
     Public _auth_id As String
     ''' <summary>
     ''' ArrayList is untyped, so items come back as Object and need a cast. The field is Nothing
@@ -37,7 +33,6 @@ Partial Public Class Gest_Docum
 
     Private components As System.ComponentModel.IContainer
 
-    ' ── DESIGNER (variables) ──
     Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
     Friend WithEvents Button57 As System.Windows.Forms.Button
