@@ -146,7 +146,7 @@ Partial Public Class Gest_Docum
             For Each fila_1 In EstructuraTipo.Rows
                 ' Root rows have neither a parent nor a file type.
                 If IsDBNull(fila_1("id_padre")) And IsDBNull(fila_1("id_tipo_fichero")) Then
-                    ResultadoNodo = CrearNodosEnResultado(fila_1("nombre"), 1, ResultadoNodo, TreeView1)
+                    ResultadoNodo = CrearNodosEnResultado(fila_1("nombre"), 1, Nothing, TreeView1)
                     llenar_resultados_hijosCabeceraSeleccionada1(fila_1("id_modelo_estructura"), ResultadoNodo)
                 End If
             Next
@@ -463,13 +463,13 @@ Partial Public Class Gest_Docum
             ' Roots not named after the element are built once, with -1 and "#" in place of a row
             ' id and name.
             If IsDBNull(fila("id_padre")) And IsDBNull(fila("id_tipo_fichero")) And fila("nombre") <> elemento Then
-                ResultadoNodo = CrearNodosEnResultado(fila("nombre"), 1, ResultadoNodo, TreeView2)
+                ResultadoNodo = CrearNodosEnResultado(fila("nombre"), 1, Nothing, TreeView2)
                 DataGridView2.Rows.Add(fila("nombre"), "", "")
                 avance_Progressbar()
                 llenar_resultados_hijos(fila("id_cabecera_estructura"), elemento, -1, "#", ResultadoNodo)
             ElseIf IsDBNull(fila("id_padre")) And IsDBNull(fila("id_tipo_fichero")) And fila("nombre") = elemento Then
                 For Each fila_detreeview In DataGridView1.Rows
-                    ResultadoNodo = CrearNodosEnResultado(fila_detreeview.cells(1).value, 1, ResultadoNodo, TreeView2)
+                    ResultadoNodo = CrearNodosEnResultado(fila_detreeview.cells(1).value, 1, Nothing, TreeView2)
                     DataGridView2.Rows.Add(fila_detreeview.cells(1).value, "", "")
                     ' This is set before recursing, so it always holds the text of the most recent
                     ' row node.

@@ -200,10 +200,10 @@ Partial Public Class Gest_Docum
         For Each fila In Me.EstructuraSeleccionada.Rows
 
             Dim nodo As TreeNode
-            ' Roots are rows with neither a parent nor a file type. nodo is still Nothing here,
+            ' Roots are rows with neither a parent nor a file type. No parent node is passed,
             ' which is allowed because raiz = 1.
             If IsDBNull(fila("id_padre")) And IsDBNull(fila("id_tipo_fichero")) Then
-                nodo = CrearNodosEnResultado(fila("nombre"), 1, nodo, TreeView1)
+                nodo = CrearNodosEnResultado(fila("nombre"), 1, Nothing, TreeView1)
                 llenar_resultados_hijosCabeceraSeleccionada(fila("id_cabecera_estructura"), nodo)
             End If
 
