@@ -158,10 +158,9 @@ Partial Public Class Gest_Docum
 
         Dim ResultadoNodo As TreeNode
         Dim consultas_cursor_final As New Consultas_Select_GD(asunto, _auth_id, id_cliente)
-        Dim dt_seleccionar As New DataTable
         ' The filter runs on the loaded EstructuraTipo, not the database. The id_padre links must
         ' form a tree, since a cycle would recurse without end.
-        dt_seleccionar = consultas_cursor_final.seleccionarDentroTabla("id_padre = " & id_padre, EstructuraTipo)
+        Dim dt_seleccionar As DataTable = consultas_cursor_final.seleccionarDentroTabla("id_padre = " & id_padre, EstructuraTipo)
 
         For Each fila_2 In dt_seleccionar.Rows
             If fila_2("id_padre") = id_padre Then

@@ -41,15 +41,9 @@ Partial Public Class Gest_Docum
 
         Dim Consultas_Select_GD = New Consultas_Select_GD(Me.asunto, Me._auth_id, Me.id_cliente)
 
-        Dim dt_ficheros As New DataTable
-        dt_ficheros = Consultas_Select_GD.seleccionarDentroTabla(" id_tipo_fichero IS NOT NULL ", Me.EstructuraSeleccionada)
+        Dim dt_uploads As DataTable = Consultas_Select_GD.GetLlEnarResultados("empleados_uploads_dnis", "id_empleado", string_cliente)
 
-        Dim dt_uploads As New DataTable
-        dt_uploads.TableName = "dt_"
-        dt_uploads = Consultas_Select_GD.GetLlEnarResultados("empleados_uploads_dnis", "id_empleado", string_cliente)
-
-        Dim dt_estructura As DataTable = New DataTable
-        dt_estructura = Consultas_Select_GD.seleccionarDentroTabla("id_padre = " & id_padre, Me.EstructuraSeleccionada)
+        Dim dt_estructura As DataTable = Consultas_Select_GD.seleccionarDentroTabla("id_padre = " & id_padre, Me.EstructuraSeleccionada)
 
         For Each Fila_estructura In dt_estructura.Rows
 
@@ -217,8 +211,7 @@ Partial Public Class Gest_Docum
     ''' </summary>
     Public Sub llenar_resultados_hijosCabeceraSeleccionada(id_padre As Integer, nodo_padre As TreeNode)
         Dim Consultas_Select_GD = New Consultas_Select_GD(Me.asunto, Me._auth_id, Me.id_cliente)
-        Dim dt_estructura As DataTable = New DataTable
-        dt_estructura = Consultas_Select_GD.seleccionarDentroTabla("id_padre = " & id_padre, Me.EstructuraSeleccionada)
+        Dim dt_estructura As DataTable = Consultas_Select_GD.seleccionarDentroTabla("id_padre = " & id_padre, Me.EstructuraSeleccionada)
 
         For Each Fila_estructura In dt_estructura.Rows
 
