@@ -80,7 +80,7 @@ Partial Public Class DividirPdf
                         ' Steps from the lowest to the highest page left once the repeated pages
                         ' are removed. With 10 pages, page 1 repeated at the start and 3 pages per
                         ' file, the ranges are 2-4, 5-7 and 8-10.
-                        For x = total_array_paginas_pdf(0) To total_array_paginas_pdf(total_array_paginas_pdf.Count - 1) Step CInt(num_hojas)
+                        For x = total_array_paginas_pdf(0) To total_array_paginas_pdf(total_array_paginas_pdf.Count - 1) Step num_hojas
 
                             ' The range end is capped at the last kept page, so the final file may
                             ' be shorter. 11 pages, no repeats and 4 per file give 1-4, 5-8 and
@@ -101,11 +101,9 @@ Partial Public Class DividirPdf
                         For Each lista_archivos In array_hastable_archivos
 
 
-                            Dim hastable1 As New Hashtable
-                            hastable1 = CType(lista_archivos, Hashtable)
+                            Dim hastable1 As Hashtable = CType(lista_archivos, Hashtable)
 
-                            Dim array_paginas As New ArrayList
-                            array_paginas = CType(hastable1.Item("paginas"), ArrayList)
+                            Dim array_paginas As ArrayList = CType(hastable1.Item("paginas"), ArrayList)
                             Dim lista_paginas_final As String = ""
                             For Each pagina In array_paginas
                                 If lista_paginas_final = "" Then
@@ -189,11 +187,9 @@ Partial Public Class DividirPdf
                     For Each lista_archivos In array_hastable_archivos
 
 
-                        Dim hastable1 As New Hashtable
-                        hastable1 = CType(lista_archivos, Hashtable)
+                        Dim hastable1 As Hashtable = CType(lista_archivos, Hashtable)
 
-                        Dim array_paginas As New ArrayList
-                        array_paginas = CType(hastable1.Item("paginas"), ArrayList)
+                        Dim array_paginas As ArrayList = CType(hastable1.Item("paginas"), ArrayList)
                         Dim lista_paginas_final As String = ""
                         For Each pagina In array_paginas
                             If lista_paginas_final = "" Then
@@ -372,11 +368,10 @@ Partial Public Class DividirPdf
                     Dim archivo_destino As String = dtg_archivos_a_obtener.Rows(fila.index).Cells.Item("Archivo").Value
                     Dim paginas_fila As String = dtg_archivos_a_obtener.Rows(fila.index).Cells.Item("Paginas").Value
 
-                    Dim pdforigen = New PdfSharp.Pdf.PdfDocument
                     Dim dividido = New PdfSharp.Pdf.PdfDocument
                     ' Import mode is what lets PDFsharp copy pages into another document; the
                     ' source is reopened for each output row.
-                    pdforigen = PdfSharp.Pdf.IO.PdfReader.Open(ruta_origen, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                    Dim pdforigen = PdfSharp.Pdf.IO.PdfReader.Open(ruta_origen, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
 
                     Dim ruta_archivo_crear As String = IO.Path.Combine(ruta_destino, archivo_destino & ".pdf")
 
@@ -412,9 +407,6 @@ Partial Public Class DividirPdf
     End Sub
 
     Private Sub bt_fichereo_origen_Click(sender As Object, e As EventArgs) Handles bt_fichereo_origen.Click
-        Dim bt As System.Windows.Forms.Button
-        bt = sender
-
         Dim OFD As New OpenFileDialog
         If OFD.ShowDialog = DialogResult.OK Then
 
@@ -548,8 +540,7 @@ Partial Public Class DividirPdf
         ' index>.pdf".
         If IO.Directory.Exists(tb_carpeta_destino.Text) Then
 
-            Dim bt As New System.Windows.Forms.Button
-            bt = sender
+            Dim bt As System.Windows.Forms.Button = sender
 
             ' Tag toggles the thumbnail view: the designer sets it to "0", and this branch sets it
             ' to 1.
@@ -593,9 +584,6 @@ Partial Public Class DividirPdf
                     Dim nombre As String = x
                     Dim ruta_archivo_crear As String = IO.Path.Combine(carpeta_destino, nombre & ".pdf")
                     pdforigen.Save(ruta_archivo_crear)
-
-
-                    carpeta_destino = ruta_archivo_crear
 
                     ' Imagen en blanco del tamaño de la miniatura: la página no se dibuja.
                     Dim bmp As Bitmap = New Bitmap(232, 232)
@@ -654,8 +642,7 @@ Partial Public Class DividirPdf
     End Sub
 
     Public Sub miniaturas(sender As Object, e As EventArgs)
-        Dim bt As New System.Windows.Forms.Button
-        bt = sender
+        Dim bt As System.Windows.Forms.Button = sender
         ' The page number comes from the Tag of the button's grandparent control.
         Dim numero_pag_miniatura As Integer = bt.Parent.Parent.Tag
 
@@ -728,8 +715,7 @@ Partial Public Class DividirPdf
     End Sub
 
     Private Sub lbx_resultado_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbx_resultado.SelectedIndexChanged
-        Dim lbx As New ListBox
-        lbx = sender
+        Dim lbx As ListBox = sender
         Dim ruta As String = lbx.SelectedItem
         If ruta IsNot Nothing Then abrir_doc(ruta)
     End Sub
@@ -768,14 +754,13 @@ Partial Public Class DividirPdf
                 c.BackColor = Color.PaleGreen
 
 
-                Dim dt = New DataTable
                 Dim consulta_dt As String = ""
                 Dim auto As String = ""
                 Dim clausula As String = ""
 
                 Dim parametros_cola As New Dictionary(Of String, Object)
                 parametros_cola.Add("@cod_tipo_cola", bt_clickeado.Text)
-                dt = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_tipos_cola WHERE f_eliminar IS NULL AND cod_tipo_cola = @cod_tipo_cola", parametros_cola)
+                Dim dt = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_tipos_cola WHERE f_eliminar IS NULL AND cod_tipo_cola = @cod_tipo_cola", parametros_cola)
 
                 ' If several rows match, the last one's values are kept. A null clausula_where
                 ' leaves clausula empty.
@@ -802,9 +787,7 @@ Partial Public Class DividirPdf
                     AddHandler cb.LostFocus, AddressOf cb_autobusqueda
                 Else
                     RemoveHandler cb.LostFocus, AddressOf cb_autobusqueda
-                    Dim dt_consulta_cb = New DataTable
-
-                    dt_consulta_cb = consulta_datatable(cb.Tag)
+                    Dim dt_consulta_cb As DataTable = consulta_datatable(cb.Tag)
 
                     cargar_combobox(cb, dt_consulta_cb, "cod", "id")
 
@@ -862,8 +845,6 @@ Partial Public Class DividirPdf
     End Function
     Public Sub cb_autobusqueda(ByVal cb As ComboBox, ByVal e As EventArgs)
 
-        Dim dt_nueva_consulta_combox = New DataTable
-
         '===============================================================
         ' el siguiente código lo que hace una búsqueda por las palabras
         ' introducidas en el cb, busca coincidencias y en el momento 
@@ -904,7 +885,7 @@ Partial Public Class DividirPdf
         Next
 
 
-        dt_nueva_consulta_combox = consulta_datatable(cb.Tag & " HAVING " & clausula_where, parametros)
+        Dim dt_nueva_consulta_combox As DataTable = consulta_datatable(cb.Tag & " HAVING " & clausula_where, parametros)
 
         ' When nothing matches, the typed text is cleared.
         If dt_nueva_consulta_combox.Rows.Count > 0 Then
