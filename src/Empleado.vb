@@ -12,9 +12,6 @@ Public Class Empleado
         Me.todosEmpleados = todosEmpleados
     End Sub
     Public Function getEmpleados() As List(Of String)
-        Dim orden = New BindingSource()
-        Dim temp As Hashtable
-        temp = New Hashtable()
         Dim cnx As Conexion = New Conexion
         Try
             If Not cnx.isOpen() Then cnx.abrirConexion()
@@ -47,11 +44,9 @@ Public Class Empleado
                                 ORDER BY e.apellidos ASC, e.nombre ASC")
             todosEmpleados = New List(Of String)
             While lector.Read()
-                Dim item_empleado As String = ""
-                item_empleado = "(" & lector("cod_empleado") & ") " & lector("nombre_completo")
+                Dim item_empleado As String = "(" & lector("cod_empleado") & ") " & lector("nombre_completo")
                 If Not todosEmpleados.Contains(item_empleado) Then todosEmpleados.Add(item_empleado)
             End While
-            orden.DataSource = temp
             lector.Close()
         Finally
             ' Cerrar la conexión cierra también el lector si la lectura ha fallado.
@@ -60,9 +55,8 @@ Public Class Empleado
         Return todosEmpleados
     End Function
     Public Sub tb_TextChanged(sender As Object, e As EventArgs)
-        Dim eltextbox As TextBox = New TextBox
+        Dim eltextbox As TextBox = sender
         Dim elListbox As ListBox
-        eltextbox = sender
         If IsNothing(todosEmpleados) Then
             MsgBox("Empleados no cargados. intentalo mas tarde")
         Else
@@ -108,11 +102,6 @@ Public Class Empleado
     End Sub
     Public Sub elegirEmpleado(lbx As ListBox, tb As TextBox)
         If lbx.SelectedIndex >= 0 Then
-            Dim posini, lon As Integer
-            posini = lbx.SelectedItem.ToString().IndexOf(" ") + 1
-            lon = lbx.SelectedItem.ToString().Length - posini
-            Dim _empleado As String = lbx.SelectedItem.ToString().Substring(posini, lon)
-
             Dim id_empleado As String = lbx.SelectedItem.ToString()
 
             RemoveHandler tb.TextChanged, AddressOf tb_TextChanged
@@ -140,8 +129,7 @@ Public Class Empleado
         Return stringBuilder.ToString()
     End Function
     Public Sub lista_autocomplete_KeyUp(sender As Object, e As KeyEventArgs)
-        Dim lista_ultimas_firmas As ListBox = New ListBox()
-        lista_ultimas_firmas = sender
+        Dim lista_ultimas_firmas As ListBox = sender
         Dim tbx_empleado As New TextBox()
         For Each tbx As Control In ObtenerControles(Of TextBox)(lista_ultimas_firmas.Parent)
             If tbx.Tag = 1 Then tbx_empleado = tbx
@@ -150,7 +138,7 @@ Public Class Empleado
             If lista_ultimas_firmas.SelectedItem = Nothing Then lista_ultimas_firmas.SelectedIndex = 0
             tbx_empleado.Text = lista_ultimas_firmas.SelectedItem.ToString()
             lista_ultimas_firmas.Hide()
-            elegirEmpleado(CType(lista_ultimas_firmas, ListBox), tbx_empleado)
+            elegirEmpleado(lista_ultimas_firmas, tbx_empleado)
         End If
     End Sub
 
