@@ -27,7 +27,6 @@ Public Class PantallaInicio
     ''' </summary>
     Private Sub Button41_Click(sender As Object, e As EventArgs) Handles Button41.Click
         Dim _form As New Gestor_Documental
-        _form = New Gestor_Documental
         _form._auth_id = _auth_id
         _form._permisos = _permisos
         _form.Show()
