@@ -459,7 +459,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY n
     End Sub
     Private todosLlenarResultados As New DataTable
     Private todosresultados As New DataTable
-    Public Function GetLlEnarResultados(ByVal tabla As String, ByVal nombre_campo As String, ByVal elementos As String) As DataTable
+    Public Function GetLlenarResultados(ByVal tabla As String, ByVal nombre_campo As String, ByVal elementos As String) As DataTable
         Dim conect As New Conexion
         If conect.isOpen = False Then
             conect.abrirConexion()

@@ -41,7 +41,7 @@ Partial Public Class Gest_Docum
 
         Dim Consultas_Select_GD = New Consultas_Select_GD(Me.asunto, Me._auth_id, Me.id_cliente)
 
-        Dim dt_uploads As DataTable = Consultas_Select_GD.GetLlEnarResultados("empleados_uploads_dnis", "id_empleado", string_cliente)
+        Dim dt_uploads As DataTable = Consultas_Select_GD.GetLlenarResultados("empleados_uploads_dnis", "id_empleado", string_cliente)
 
         Dim dt_estructura As DataTable = Consultas_Select_GD.seleccionarDentroTabla("id_padre = " & id_padre, Me.EstructuraSeleccionada)
 
