@@ -208,7 +208,7 @@ Partial Public Class Gest_Docum
             Exit Sub
         End If
         Dim arbol As TreeView = CType(sender, TreeView)
-        Dim punto As Point = CType(sender, TreeView).PointToClient(New Point(e.X, e.Y))
+        Dim punto As Point = arbol.PointToClient(New Point(e.X, e.Y))
         Dim nodo_destino As TreeNode = arbol.GetNodeAt(punto)
         ' Only recompute when the hovered node changes, or when it is the dragged node itself, which
         ' may already be selected as the drag starts. Walking up from the target refuses a drop
