@@ -250,28 +250,24 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
         Me.Text = " Gestor Documental " & consulta_string("SELECT UCASE(nombre_completo) as nombre_completo FROM empleados WHERE cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "nombre_completo") & " (" & _auth_id & "). Delegación de " & delegacion_auth_id
 
         'Empleado
-        Dim grupo_empleados As New GroupBox
-        grupo_empleados = Gb_empleados("gb_empleados", "Seleccionar empleado")
+        Dim grupo_empleados As GroupBox = Gb_empleados("gb_empleados", "Seleccionar empleado")
         Me.tlp_modulos.Controls.Add(grupo_empleados, 0, 0)
         ' DoWork runs on a thread-pool thread while the rest of Load carries on; it hooks the
         ' autocomplete to the txt_nombre and lbx_nombre of the group just added.
         Me.Cargar_empleados_worker.RunWorkerAsync()
 
         'Delegaciones
-        Dim grupo_delegaciones As New GroupBox
-        grupo_delegaciones = Gb_delegaciones("gb_delegaciones", "Seleccionar delegación")
+        Dim grupo_delegaciones As GroupBox = Gb_delegaciones("gb_delegaciones", "Seleccionar delegación")
         Me.tlp_modulos.Controls.Add(grupo_delegaciones, 0, 1)
 
         'Modulos, submodulos y tipos_ficheros
-        Dim mi_delegacion As Integer = Me.mi_delegacion()
+        Me.mi_delegacion()
         Dim consulta As String = "SELECT * FROM modulos"
-        Dim gb_modulos As New GroupBox
-        gb_modulos = Modulo_submodulo_tipofichero(consulta, "modulos", "id_modulo", "modulo")
+        Dim gb_modulos As GroupBox = Modulo_submodulo_tipofichero(consulta, "modulos", "id_modulo", "modulo")
         Me.tlp_modulos.Controls.Add(gb_modulos, 0, 2)
 
         'Acciones Subir
-        Dim grupo_botones_origen As New GroupBox
-        grupo_botones_origen = Gb_botones_origen("gb_botones_origen", "Acciones")
+        Dim grupo_botones_origen As GroupBox = Gb_botones_origen("gb_botones_origen", "Acciones")
         Me.tlp_archivos.Controls.Add(grupo_botones_origen, 0, 0)
 
         Crear_directorio("C:\Gestor_Documental\")
@@ -309,8 +305,8 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
             conexion_bd.abrirConexion()
         End If
         ' Closes this session's access record by stamping the exit time on the id_acceso row.
-        Dim sInsert As String = "UPDATE gstpr_acceso SET fecha_salida= Now() WHERE id_acceso = " & Me.id_acceso
-        conexion_bd.manipuladorDatos(sInsert)
+        Dim sUpdate As String = "UPDATE gstpr_acceso SET fecha_salida= Now() WHERE id_acceso = " & Me.id_acceso
+        conexion_bd.manipuladorDatos(sUpdate)
         conexion_bd.cerrarConexion()
 
         ' Clearing and saving these settings keeps the drive and folder values from carrying over
@@ -376,8 +372,7 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
 
         For Each Registro In datatable_botones.Rows
             'Crea el boton
-            Dim boton As New Button
-            boton = Crear_cuadro_herramienta(5, Registro(campo_id), Registro(campo_nombre), 0, 1)
+            Dim boton As Button = Crear_cuadro_herramienta(5, Registro(campo_id), Registro(campo_nombre), 0, 1)
             boton.Dock = DockStyle.Fill
             ' Every button gets Seleccionar_boton first and then the handler for its group. The
             ' handlers run in the order they were added. A nombre other than the three below gets
