@@ -24,16 +24,14 @@ Partial Public Class Gestor_Documental
         Next
         ' Tag 1 marks the selected button. When the click deselected it, nothing new is built.
         If boton.Tag = 1 Then
-            Dim grupo As New GroupBox
-            grupo = Modulo_submodulo_tipofichero(consulta, "submodulos", "id_submodulo", "submodulo")
+            Dim grupo As GroupBox = Modulo_submodulo_tipofichero(consulta, "submodulos", "id_submodulo", "submodulo")
             ' Row 3 of tlp_modulos is for submodules and row 4 is for file types.
             tlp_modulos.Controls.Add(grupo, 0, 3)
         End If
     End Sub
 
     Public Sub Seleccionar_submodulos(sender As Object, e As EventArgs)
-        Dim boton As New Button
-        boton = CType(sender, Button)
+        Dim boton As Button = CType(sender, Button)
         Dim id_submodulo As Integer = CType(boton.Name, Integer)
         Dim consulta As String = "SELECT * FROM tipos_ficheros WHERE id_submodulo = " & id_submodulo
         For Each controlDesinstanciado As Control In ObtenerControles(Of GroupBox)(tlp_modulos)
@@ -47,15 +45,13 @@ Partial Public Class Gestor_Documental
             End If
         Next
         If boton.Tag = 1 Then
-            Dim grupo As New GroupBox
-            grupo = Modulo_submodulo_tipofichero(consulta, "tipos_ficheros", "id_tipo_fichero", "tipo_fichero")
+            Dim grupo As GroupBox = Modulo_submodulo_tipofichero(consulta, "tipos_ficheros", "id_tipo_fichero", "tipo_fichero")
             tlp_modulos.Controls.Add(grupo, 0, 4)
         End If
     End Sub
 
     Public Sub Seleccionar_tipos_ficheros(sender As Object, e As EventArgs)
-        Dim boton As New Button
-        boton = CType(sender, Button)
+        Dim boton As Button = CType(sender, Button)
         Dim id_tipo_ficheros As Integer = CType(boton.Name, Integer)
         For Each controlDesinstanciado As Control In ObtenerControles(Of GroupBox)(tlp_archivos)
             If controlDesinstanciado.Name = "gb_campo_requerido" Or controlDesinstanciado.Name = "gb_dtg_multiple" Then
@@ -71,12 +67,10 @@ Partial Public Class Gestor_Documental
                 MsgBox("No hay configuración para la opcion seleccionada")
                 Return
             End If
-            Dim groupbox_campos_requeridos As New GroupBox
-            groupbox_campos_requeridos = Campos_requeridos(elementos_campos_requeridos)
+            Dim groupbox_campos_requeridos As GroupBox = Campos_requeridos(elementos_campos_requeridos)
             tlp_archivos.Controls.Add(groupbox_campos_requeridos, 0, 3)
 
-            Dim groupbox_dtg_multiples As New GroupBox
-            groupbox_dtg_multiples = Gb_dtg_multiple("gb_dtg_multiple", "Configuracion de archivos para subir al servidor de documentos")
+            Dim groupbox_dtg_multiples As GroupBox = Gb_dtg_multiple("gb_dtg_multiple", "Configuracion de archivos para subir al servidor de documentos")
             ' The grid group sits in row 2, above the fields group in row 3.
             tlp_archivos.Controls.Add(groupbox_dtg_multiples, 0, 2)
 
@@ -92,8 +86,7 @@ Partial Public Class Gestor_Documental
             If Not IsNothing(tablelayoutpanel_dtg_multiple_control.GetControlFromPosition(0, 1)) Then
                 tablelayoutpanel_dtg_multiple_control.Controls.Remove(tablelayoutpanel_dtg_multiple_control.GetControlFromPosition(0, 1))
             End If
-            Dim dtg_multiple As New DataGridView
-            dtg_multiple = llenar_dtg_multiple(0)
+            Dim dtg_multiple As DataGridView = llenar_dtg_multiple(0)
             tablelayoutpanel_dtg_multiple_control.Controls.Add(dtg_multiple, 0, 1)
             tablelayoutpanel_dtg_multiple_control.SetColumnSpan(dtg_multiple, 2)
         End If
@@ -171,10 +164,9 @@ Partial Public Class Gestor_Documental
 
         tlp_gb_campo_requerido.Dock = DockStyle.Fill
         Dim fila As Integer = 1
-        Dim columna As Integer = 0
         Dim id_ruta As String = "" 'ubicamos el valor
         For Each registro_campo_requerido As Object In elementos_campos_requeridos.Rows
-            Dim bt_nombre_campo As New Button 'creamos al boton que corresponde con el nombre del campo requerido
+            Dim bt_nombre_campo As Button 'creamos al boton que corresponde con el nombre del campo requerido
             ' The button is named by cod_campo and shows nombre_button, or cod_campo when that is
             ' NULL.
             bt_nombre_campo = Crear_cuadro_herramienta(5, CType(registro_campo_requerido("cod_campo"), String), IIf(IsDBNull(registro_campo_requerido("nombre_button")), registro_campo_requerido("cod_campo"), registro_campo_requerido("nombre_button")), 0, 1)
@@ -190,7 +182,7 @@ Partial Public Class Gestor_Documental
             Dim campo_visible_tabla_campo_requerido As String
             Dim setcolumnspan_campo_requerido, is_enable As Integer
             Dim consulta_campo_requerido As String
-            Dim tb_campo_requerido As New Object 'creamos al cuadro de texto
+            Dim tb_campo_requerido As Object 'creamos al cuadro de texto
             ' "#" and -1 stand for a NULL column in the configuration row, and "#" in consulta
             ' means no query is configured. A NULL setcolumnspan or is_enable counts as 1.
             tabla_campo_requerido = IIf(IsDBNull(registro_campo_requerido("tabla_origen_campo")), "#", registro_campo_requerido("tabla_origen_campo"))
@@ -213,10 +205,9 @@ Partial Public Class Gestor_Documental
                     End If
                     todos_datos = consulta_lista_string(consulta_campo_requerido)
                 End If
-                Dim cuadro_texto As New TextBox
                 ' The control built for a type 2 field must be a TextBox, or this assignment
                 ' throws.
-                cuadro_texto = tb_campo_requerido
+                Dim cuadro_texto As TextBox = tb_campo_requerido
                 Dim lista_autocomplete As New Empleado(_auth_id, todos_datos)
                 AddHandler cuadro_texto.TextChanged, AddressOf lista_autocomplete.tb_TextChanged
                 AddHandler cuadro_texto.Click, AddressOf lista_autocomplete.input_Click
@@ -235,14 +226,12 @@ Partial Public Class Gestor_Documental
         tlp_gb_campo_requerido.Controls.Add(lbx_nombre, 1, tlp_gb_campo_requerido.RowCount - 1)
         tlp_gb_campo_requerido.SetColumnSpan(lbx_nombre, 3)
 
-        Dim bt_añadir_administrativo As New Button
-        bt_añadir_administrativo = Crear_cuadro_herramienta(5, "bt_añadir_documento", "añadir documento", 0, 1)
+        Dim bt_añadir_administrativo As Button = Crear_cuadro_herramienta(5, "bt_añadir_documento", "añadir documento", 0, 1)
         bt_añadir_administrativo.Dock = DockStyle.Fill
         tlp_gb_campo_requerido.Controls.Add(bt_añadir_administrativo, 3, 0)
         AddHandler bt_añadir_administrativo.Click, AddressOf Ubicar_documento_individual_definitivo
 
-        Dim tb_ruta As New TextBox
-        tb_ruta = Crear_cuadro_herramienta(2, "tb_ruta", "", 0, 0) 'cremos al cuadro de texto de la ruta
+        Dim tb_ruta As TextBox = Crear_cuadro_herramienta(2, "tb_ruta", "", 0, 0) 'cremos al cuadro de texto de la ruta
         tb_ruta.Dock = DockStyle.Fill
         tb_ruta.Text = consulta_string("SELECT ruta FROM rutas WHERE id_ruta = " & id_ruta, "ruta") 'consultamos la ruta de la BBDD
         tlp_gb_campo_requerido.Controls.Add(tb_ruta, 0, 0)
@@ -256,8 +245,7 @@ Partial Public Class Gestor_Documental
     End Function
 
     Public Sub traspasar_datos_a_dtg_multiple(sender As Button, e As MouseEventArgs)
-        Dim boton_clicado As New Button
-        boton_clicado = sender
+        Dim boton_clicado As Button = sender
         Dim is_enable As String = CType(boton_clicado.Tag, String)
         ' A right click only toggles the button's mark (Tag 1 and green). Any other button copies
         ' the field value into the grid.
@@ -297,7 +285,7 @@ Partial Public Class Gestor_Documental
             ' The button's name is the field code and must match a column name in dtg_multiple, or
             ' Cells throws.
             Dim columna_a_añadir As String = boton_clicado.Name
-            Dim control_a_analizar As New Object
+            Dim control_a_analizar As Object
             Dim fila As Integer
             Dim columna As Integer
             fila = tlp_gb_campo_requerido.GetPositionFromControl(boton_clicado).Row
