@@ -24,8 +24,7 @@ Partial Public Class Gestor_Documental
             .Dock = DockStyle.Fill
         }
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(1, 2, "tlp_new_opencola")
+        Dim tlp As TableLayoutPanel = crear_tlp(1, 2, "tlp_new_opencola")
 
         tlp.ColumnStyles.Clear()
         ' Percent styles are relative weights, so 1 / ColumnCount gives each column an equal
@@ -43,20 +42,18 @@ Partial Public Class Gestor_Documental
             End If
         Next
 
-        Dim lb_origen As New Label
-        lb_origen = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
+        Dim lb_origen As Label = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
 
         Dim LstCola As New ListBox With {
             .Dock = DockStyle.Fill,
             .Name = "LstCola"
         }
 
-        Dim HtColas As New Hashtable
-        HtColas = colas_seleccionadas()
+        Dim HtColas As Hashtable = colas_seleccionadas()
 
         Dim count_colas As Integer = 0
         Dim consulta As String = ""
-        Dim Dt As New DataTable
+        Dim Dt As DataTable
         Dim txt_colas As String = ""
         ' Each chosen filter adds one "c.<key> = <value>" condition joined with AND. Each caption
         ' name is put in front of the earlier ones, so the label lists them in reverse of the
@@ -119,8 +116,7 @@ Partial Public Class Gestor_Documental
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
             tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
-        Dim gb As New GroupBox
-        gb = Gb_ver_doc_archivados("gb_ver_doc_archivados", "Archivos guardados en gestor documental segun tipo fichero seleccionado")
+        Dim gb As GroupBox = Gb_ver_doc_archivados("gb_ver_doc_archivados", "Archivos guardados en gestor documental segun tipo fichero seleccionado")
         tlp_archivos.Controls.Add(gb, 0, 1)
 
         Dim gb_multiple As New GroupBox
@@ -132,17 +128,16 @@ Partial Public Class Gestor_Documental
             End If
         Next
         Dim tlp_multiples As New TableLayoutPanel
-        For Each ctr4 In ObtenerControles(Of TableLayoutPanel)(gb_multiple)
-            If ctr4.Name = "tlp_multiples" Then
-                tlp_multiples = ctr4
+        For Each ctr In ObtenerControles(Of TableLayoutPanel)(gb_multiple)
+            If ctr.Name = "tlp_multiples" Then
+                tlp_multiples = ctr
             End If
         Next
         If Not IsNothing(tlp_multiples.GetControlFromPosition(0, 1)) Then
             tlp_multiples.Controls.Remove(tlp_multiples.GetControlFromPosition(0, 1))
         End If
 
-        Dim dtg_multiple As New DataGridView
-        dtg_multiple = llenar_dtg_multiple(2)
+        Dim dtg_multiple As DataGridView = llenar_dtg_multiple(2)
         tlp_multiples.Controls.Add(dtg_multiple, 0, 1)
         ' The grid spans both columns of the 2x2 tlp_multiples built in Gb_dtg_multiple.
         tlp_multiples.SetColumnSpan(dtg_multiple, 2)
@@ -153,8 +148,7 @@ Partial Public Class Gestor_Documental
         gb.Text = txt_gb
         gb.Dock = DockStyle.Fill
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(1, 2, "tlp_new_ver_doc_archivados")
+        Dim tlp As TableLayoutPanel = crear_tlp(1, 2, "tlp_new_ver_doc_archivados")
 
         tlp.ColumnStyles.Clear()
         For i = 0 To tlp.ColumnCount - 1
@@ -171,19 +165,17 @@ Partial Public Class Gestor_Documental
         tlp.Dock = DockStyle.Fill
 
 
-        Dim lb_origen As New Label
-        lb_origen = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
+        Dim lb_origen As Label = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
 
         Dim LstCola As New ListBox
         LstCola.Dock = DockStyle.Fill
         LstCola.Name = "Lstver_doc_archivados"
 
-        Dim HtColas As New Hashtable
-        HtColas = colas_seleccionadas()
+        Dim HtColas As Hashtable = colas_seleccionadas()
 
         Dim count_colas As Integer = 0
         Dim txt_colas As String = ""
-        Dim Dt As New DataTable
+        Dim Dt As DataTable
         Dim where As String = ""
         ' Newest uploads come first.
         Dim order_by = " ORDER BY a.id_upload DESC"
@@ -240,8 +232,7 @@ Partial Public Class Gestor_Documental
         gb.Text = txt_gb
         gb.Dock = DockStyle.Fill
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(6, 1, "tlp_new_botones")
+        Dim tlp As TableLayoutPanel = crear_tlp(6, 1, "tlp_new_botones")
 
         tlp.ColumnStyles.Clear()
         For i = 0 To tlp.ColumnCount - 1
@@ -258,24 +249,19 @@ Partial Public Class Gestor_Documental
         tlp.Dock = DockStyle.Fill
 
 
-        Dim bt_explorar_archivos As New Button
-        bt_explorar_archivos = Crear_cuadro_herramienta(5, "bt_explorar_archivos", "Explorar Archivos", 0, 1)
+        Dim bt_explorar_archivos As Button = Crear_cuadro_herramienta(5, "bt_explorar_archivos", "Explorar Archivos", 0, 1)
         AddHandler bt_explorar_archivos.Click, AddressOf Abrir_gb_opendirectory
 
-        Dim bt_explorar_cola As New Button
-        bt_explorar_cola = Crear_cuadro_herramienta(5, "bt_explorar_cola", "Explorar ColaDoc", 0, 1)
+        Dim bt_explorar_cola As Button = Crear_cuadro_herramienta(5, "bt_explorar_cola", "Explorar ColaDoc", 0, 1)
         AddHandler bt_explorar_cola.Click, AddressOf Abrir_gb_opencola
 
-        Dim bt_enviar_a_cola As New Button
-        bt_enviar_a_cola = Crear_cuadro_herramienta(5, "bt_enviar_a_cola", "Enviar a ColaDoc", 0, 1)
+        Dim bt_enviar_a_cola As Button = Crear_cuadro_herramienta(5, "bt_enviar_a_cola", "Enviar a ColaDoc", 0, 1)
         AddHandler bt_enviar_a_cola.Click, AddressOf enviar_documento_a_coladoc
 
-        Dim bt_dividir As New Button
-        bt_dividir = Crear_cuadro_herramienta(5, "bt_dividir", "Dividir pdf", 0, 1)
+        Dim bt_dividir As Button = Crear_cuadro_herramienta(5, "bt_dividir", "Dividir pdf", 0, 1)
         AddHandler bt_dividir.Click, AddressOf dividir_pdf
 
-        Dim bt_ver As New Button
-        bt_ver = Crear_cuadro_herramienta(5, "bt_ver", "Ver Doc Archivados", 0, 1)
+        Dim bt_ver As Button = Crear_cuadro_herramienta(5, "bt_ver", "Ver Doc Archivados", 0, 1)
         AddHandler bt_ver.Click, AddressOf Abrir_gb_ver_doc_archivados
 
 
@@ -302,8 +288,7 @@ Partial Public Class Gestor_Documental
         gb.Text = txt_gb
         gb.Dock = DockStyle.Fill
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(2, 2, "tlp_multiples")
+        Dim tlp As TableLayoutPanel = crear_tlp(2, 2, "tlp_multiples")
 
         tlp.ColumnStyles.Clear()
         For i = 0 To tlp.ColumnCount - 1
@@ -326,12 +311,10 @@ Partial Public Class Gestor_Documental
         Next
         tlp.Dock = DockStyle.Fill
 
-        Dim txt_ruta As New TextBox
-        Dim bt_subir_documento As New Button
-        txt_ruta = Crear_cuadro_herramienta(2, "txt_ruta", "Ruta origen archivos", 0, 0)
+        Dim txt_ruta As TextBox = Crear_cuadro_herramienta(2, "txt_ruta", "Ruta origen archivos", 0, 0)
         txt_ruta.Multiline = True
 
-        bt_subir_documento = Crear_cuadro_herramienta(5, "Bt_subir", "Subir Documentos", 0, 1)
+        Dim bt_subir_documento As Button = Crear_cuadro_herramienta(5, "Bt_subir", "Subir Documentos", 0, 1)
         AddHandler bt_subir_documento.Click, AddressOf Ubicar_documento_definitivo
 
 
@@ -351,8 +334,7 @@ Partial Public Class Gestor_Documental
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
             tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
-        Dim gb As New GroupBox
-        gb = Gb_leer_correos("Gb_leer_correos", "Gestionar Correos Entrantes")
+        Dim gb As GroupBox = Gb_leer_correos("Gb_leer_correos", "Gestionar Correos Entrantes")
         tlp_archivos.Controls.Add(gb, 0, 1)
     End Sub
 
@@ -360,16 +342,14 @@ Partial Public Class Gestor_Documental
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
             tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
-        Dim gb As New GroupBox
-        gb = Gb_leer_correos("gb_openfile_directory", "Explorar Archivos")
+        Dim gb As GroupBox = Gb_leer_correos("gb_openfile_directory", "Explorar Archivos")
         tlp_archivos.Controls.Add(gb, 0, 1)
     End Sub
     Sub Abrir_gb_opencola(ByVal sender As Object, ByVal e As EventArgs)
         If Not IsNothing(tlp_archivos.GetControlFromPosition(0, 1)) Then
             tlp_archivos.GetControlFromPosition(0, 1).Dispose()
         End If
-        Dim gb As New GroupBox
-        gb = Gb_opencola("gb_opencola", "Explorar ColaDoc")
+        Dim gb As GroupBox = Gb_opencola("gb_opencola", "Explorar ColaDoc")
         tlp_archivos.Controls.Add(gb, 0, 1)
     End Sub
     Public Function Gb_empleados(ByVal nombre As String, ByVal txt_gb As String) As GroupBox
@@ -379,15 +359,12 @@ Partial Public Class Gestor_Documental
             .Dock = DockStyle.Fill
         }
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(2, 2, "tlp_new_empleados")
+        Dim tlp As TableLayoutPanel = crear_tlp(2, 2, "tlp_new_empleados")
 
-        Dim bt_empleado As New Button
-        bt_empleado = Crear_cuadro_herramienta(5, "bt_empleado", "Empleado", 0, 1)
+        Dim bt_empleado As Button = Crear_cuadro_herramienta(5, "bt_empleado", "Empleado", 0, 1)
         AddHandler bt_empleado.Click, AddressOf Seleccionar_boton
 
-        Dim txt_nombre As New TextBox
-        txt_nombre = Crear_cuadro_herramienta(2, "txt_nombre", yo(), 0, 1)
+        Dim txt_nombre As TextBox = Crear_cuadro_herramienta(2, "txt_nombre", yo(), 0, 1)
         txt_nombre.ReadOnly = True
 
         Dim lbx_nombre As New ListBox With {
@@ -413,15 +390,12 @@ Partial Public Class Gestor_Documental
             .Dock = DockStyle.Fill
         }
         gb.Font = New Font(gb.Font, FontStyle.Bold) ' Cambiar a negrita
-        Dim tlp As New TableLayoutPanel
-        tlp = crear_tlp(2, 1, "tlp_new_delegaciones")
+        Dim tlp As TableLayoutPanel = crear_tlp(2, 1, "tlp_new_delegaciones")
 
-        Dim bt_delegacion As New Button
-        bt_delegacion = Crear_cuadro_herramienta(5, "bt_delegacion", "Delegación", 0, 1)
+        Dim bt_delegacion As Button = Crear_cuadro_herramienta(5, "bt_delegacion", "Delegación", 0, 1)
         AddHandler bt_delegacion.Click, AddressOf Seleccionar_boton
 
-        Dim cb_delegaciones As New ComboBox
-        cb_delegaciones = Crear_cuadro_herramienta(1, "cb_delegaciones", "", 0, 1)
+        Dim cb_delegaciones As ComboBox = Crear_cuadro_herramienta(1, "cb_delegaciones", "", 0, 1)
         cargar_combobox(cb_delegaciones, consulta_datatable("SELECT id_delegacion, delegacion FROM delegaciones ORDER BY delegacion"), "delegacion", "id_delegacion")
 
         tlp.Controls.Add(bt_delegacion, 0, 0)
