@@ -52,9 +52,9 @@ Partial Public Class Gestor_Documental
         Dim HtColas As Hashtable = colas_seleccionadas()
 
         Dim count_colas As Integer = 0
-        Dim consulta As String = ""
-        Dim Dt As DataTable
         Dim txt_colas As String = ""
+        Dim Dt As DataTable
+        Dim where_colas As String = ""
         ' Each chosen filter adds one "c.<key> = <value>" condition joined with AND. Each caption
         ' name is put in front of the earlier ones, so the label lists them in reverse of the
         ' Hashtable's order, and that order is not fixed.
@@ -63,20 +63,20 @@ Partial Public Class Gestor_Documental
                 count_colas += 1
                 Select Case entry.Key
                     Case "cod_empleado"
-                        txt_colas = IIf(txt_colas.Length > 1, txt_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
-                        consulta = IIf(consulta.Length > 1, "EMPLEADO - " & consulta, "EMPLEADO")
+                        where_colas = IIf(where_colas.Length > 1, where_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
+                        txt_colas = IIf(txt_colas.Length > 1, "EMPLEADO - " & txt_colas, "EMPLEADO")
                     Case "id_delegacion"
-                        txt_colas = IIf(txt_colas.Length > 1, txt_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
-                        consulta = IIf(consulta.Length > 1, "DELEGACION - " & consulta, "DELEGACION")
+                        where_colas = IIf(where_colas.Length > 1, where_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
+                        txt_colas = IIf(txt_colas.Length > 1, "DELEGACION - " & txt_colas, "DELEGACION")
                     Case "id_modulo"
-                        txt_colas = IIf(txt_colas.Length > 1, txt_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
-                        consulta = IIf(consulta.Length > 1, "MODULO - " & consulta, "MODULO")
+                        where_colas = IIf(where_colas.Length > 1, where_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
+                        txt_colas = IIf(txt_colas.Length > 1, "MODULO - " & txt_colas, "MODULO")
                     Case "id_submodulo"
-                        txt_colas = IIf(txt_colas.Length > 1, txt_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
-                        consulta = IIf(consulta.Length > 1, "SUBMODULO - " & consulta, "SUBMODULO")
+                        where_colas = IIf(where_colas.Length > 1, where_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
+                        txt_colas = IIf(txt_colas.Length > 1, "SUBMODULO - " & txt_colas, "SUBMODULO")
                     Case "id_tipo_fichero"
-                        txt_colas = IIf(txt_colas.Length > 1, txt_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
-                        consulta = IIf(consulta.Length > 1, "TIPO FICHERO - " & consulta, "TIPO FICHERO")
+                        where_colas = IIf(where_colas.Length > 1, where_colas & " AND c." & entry.Key & " = " & entry.Value, "c." & entry.Key & " = " & entry.Value)
+                        txt_colas = IIf(txt_colas.Length > 1, "TIPO FICHERO - " & txt_colas, "TIPO FICHERO")
                 End Select
             End If
         Next
@@ -84,11 +84,11 @@ Partial Public Class Gestor_Documental
         If count_colas = 0 Then
             MsgBox("No ha seleccionado ninguna cola para ver.")
         Else
-            lb_origen.Text = consulta
+            lb_origen.Text = txt_colas
             ' Only entries with neither f_eliminar nor f_gestionar set are listed. Each item is
             ' the queue id and the file name joined by "<>". MySQL CONCAT gives NULL when the LEFT
             ' JOIN finds no upload, and such an entry shows as blank.
-            Dt = consulta_datatable("SELECT CONCAT(c.id_colaupload, '<>', u.nombre_fichero) as resultado FROM gestorDocumental_gestion_upload_cola as c LEFT JOIN uploads as u on u.id_upload=c.id_upload WHERE (c.f_eliminar IS NULL AND c.f_gestionar IS NULL) AND " & txt_colas)
+            Dt = consulta_datatable("SELECT CONCAT(c.id_colaupload, '<>', u.nombre_fichero) as resultado FROM gestorDocumental_gestion_upload_cola as c LEFT JOIN uploads as u on u.id_upload=c.id_upload WHERE (c.f_eliminar IS NULL AND c.f_gestionar IS NULL) AND " & where_colas)
             For Each row In Dt.Rows
                 LstCola.Items.Add(row("resultado"))
             Next
