@@ -16,8 +16,7 @@ Partial Public Class Gestor_Documental
         gb.Dock = DockStyle.Fill
         gb.Font = New Drawing.Font(gb.Font, FontStyle.Bold)
 
-        Dim tlp_gb_leer_correos As New TableLayoutPanel
-        tlp_gb_leer_correos = crear_tlp(5, 5, "tlp_new_leer_correos")
+        Dim tlp_gb_leer_correos As TableLayoutPanel = crear_tlp(5, 5, "tlp_new_leer_correos")
 
         tlp_gb_leer_correos.ColumnStyles.Clear()
         ' Percent sizes act as relative weights. Column 4 gets 0.32 against 0.18 for each of the
@@ -158,10 +157,9 @@ Partial Public Class Gestor_Documental
 
             txt_fichero_origen.Text = submitFile.FileName
 
-            Dim pdfnumberofpages As New PdfDocument
             ' InformationOnly reads document metadata such as the page count without importing it
             ' for editing.
-            pdfnumberofpages = PdfReader.Open(submitFile.FileName, PdfDocumentOpenMode.InformationOnly)
+            Dim pdfnumberofpages As PdfDocument = PdfReader.Open(submitFile.FileName, PdfDocumentOpenMode.InformationOnly)
 
             txt_total_paginas.Text = pdfnumberofpages.PageCount
 
@@ -221,9 +219,6 @@ Partial Public Class Gestor_Documental
 
     Public Sub datos_archivos(ruta As String)
 
-        Dim lb_total_pag As New Label
-        Dim pdfnumberofpages As New PdfDocument
-
         Dim txtb_total_pag As New TextBox
         Dim txtb_tamano As New TextBox
         Dim txtb_hash As New TextBox
@@ -246,7 +241,7 @@ Partial Public Class Gestor_Documental
 
         Select Case formato_doc
             Case "pdf"
-                pdfnumberofpages = PdfReader.Open(ruta, PdfDocumentOpenMode.InformationOnly)
+                Dim pdfnumberofpages As PdfDocument = PdfReader.Open(ruta, PdfDocumentOpenMode.InformationOnly)
                 txtb_total_pag.Text = pdfnumberofpages.PageCount
             Case Else
                 txtb_total_pag.Text = ""
@@ -276,10 +271,9 @@ Partial Public Class Gestor_Documental
     Public Function ver_coladoc(id_cola As Integer, tabla_origen As String, cola As String) As System.Collections.ArrayList
 
         Dim lista As New ArrayList
-        Dim dt As New DataTable
         ' tabla_origen must contain an underscore; only the part after the first one is used, for
         ' example "x_facturas" gives "facturas".
-        dt = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_tipos_cola WHERE f_eliminar IS NULL AND tabla_origen = '" & EscaparSql(tabla_origen.Split("_")(1)) & "'")
+        Dim dt As DataTable = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_tipos_cola WHERE f_eliminar IS NULL AND tabla_origen = '" & EscaparSql(tabla_origen.Split("_")(1)) & "'")
 
         Dim campo_id_tabla_origen As String = ""
         Dim campo_codigo_tabla_origen As String = ""
@@ -299,7 +293,6 @@ Partial Public Class Gestor_Documental
 
         Else
 
-            dt_coladoc = New DataTable
             ' The column name comes from the tipos_cola row read above, and id_cola is numeric.
             dt_coladoc = consulta_datatable("SELECT id_colaupload, id_upload, " & campo_id_tabla_origen & " FROM gestorDocumental_gestion_upload_cola WHERE f_gestionar IS NULL AND " & campo_id_tabla_origen & " = " & id_cola)
 
@@ -323,7 +316,6 @@ Partial Public Class Gestor_Documental
         ' The split tab is selected before the form is embedded in it.
         tc_subir_documentacion.SelectedIndex = 1
         Dim divPDF As New DividirPdf
-        divPDF = New DividirPdf
         ' A Form must stop being top-level before it can be added as a child control.
         divPDF.TopLevel = False
         divPDF.FormBorderStyle = Windows.Forms.FormBorderStyle.None
@@ -380,8 +372,7 @@ as nombre_completo FROM empleados WHERE cod_empleado = '" & EscaparSql(_auth_id)
     'Lista de empleados
     Public Sub lista_autocomplete_KeyUp(sender As Object, e As KeyEventArgs)
 
-        Dim lista_empleados As New ListBox
-        lista_empleados = CType(sender, ListBox)
+        Dim lista_empleados As ListBox = CType(sender, ListBox)
 
         Dim tb_empleado As New TextBox
         For Each control As Control In ObtenerControles(Of TextBox)(lista_empleados.Parent)
@@ -433,11 +424,6 @@ as nombre_completo FROM empleados WHERE cod_empleado = '" & EscaparSql(_auth_id)
 
         If lbx.SelectedIndex >= 0 Then
 
-            ' Text after the first space; for "(12) APELLIDOS, NOMBRE" that is "APELLIDOS,
-            ' NOMBRE".
-            Dim indice As Integer = lbx.SelectedItem.ToString.IndexOf(" ") + 1
-            Dim cuantos As Integer = lbx.SelectedItem.ToString.Length - indice
-            Dim nombre_pelado As String = lbx.SelectedItem.ToString.Substring(indice, cuantos)
             Dim nombre_completo As String = lbx.SelectedItem.ToString
 
             ' The handler is detached while the chosen name is written, so this assignment does
@@ -457,12 +443,10 @@ as nombre_completo FROM empleados WHERE cod_empleado = '" & EscaparSql(_auth_id)
 
     Public Sub tb_TextChanged(sender As Object, e As EventArgs)
 
-        Dim tbx As New TextBox
-        tbx = CType(sender, TextBox)
+        Dim tbx As TextBox = CType(sender, TextBox)
 
         For Each control As Control In ObtenerControles(Of TextBox)(tbx.Parent)
-            Dim txt_empleado As New TextBox
-            txt_empleado = CType(control, TextBox)
+            Dim txt_empleado As TextBox = CType(control, TextBox)
             ' Tag marks the text box being typed in. Every sibling is reset to 0 first so only one
             ' box holds 1, which lista_autocomplete_KeyUp uses to know where to write the choice.
             txt_empleado.Tag = 0
