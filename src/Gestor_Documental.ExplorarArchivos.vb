@@ -42,70 +42,58 @@ Partial Public Class Gestor_Documental
 
         tlp_gb_leer_correos.Dock = DockStyle.Fill
 
-        Dim l1 As New Label
-        Dim l3 As New Label
-        Dim t3 As New TextBox
-        Dim l4 As New Label
-        Dim t4 As New TextBox
-        Dim l5 As New Label
-        Dim t5 As New TextBox
-        Dim l6 As New Label
-        Dim l7 As New Label
-        Dim lb_origen As New Label
-
-        lb_origen = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
+        Dim lb_origen As Label = Crear_cuadro_herramienta(4, "lb_origen", "Ruta origen archivos", 0, 0)
         ' The remembered folder is shown only when that setting is on.
         If My.Settings.ChkCarpeta = True Then
             lb_origen.Text = My.Settings.StrCarpeta
         End If
 
-        l1 = Crear_cuadro_herramienta(4, "lb_unidad", "Unidad", 0, 1)
+        Dim lb_unidad As Label = Crear_cuadro_herramienta(4, "lb_unidad", "Unidad", 0, 1)
 
-        l3 = Crear_cuadro_herramienta(4, "lb_total_pag", "Total Pág.", 0, 1)
-        t3 = Crear_cuadro_herramienta(2, "txtb_total_pag", "", 0, 0)
+        Dim lb_total_pag As Label = Crear_cuadro_herramienta(4, "lb_total_pag", "Total Pág.", 0, 1)
+        Dim txtb_total_pag As TextBox = Crear_cuadro_herramienta(2, "txtb_total_pag", "", 0, 0)
 
-        l4 = Crear_cuadro_herramienta(4, "lb_tamano", "Tamaño", 0, 1)
-        t4 = Crear_cuadro_herramienta(2, "txtb_tamano", "", 0, 0)
+        Dim lb_tamano As Label = Crear_cuadro_herramienta(4, "lb_tamano", "Tamaño", 0, 1)
+        Dim txtb_tamano As TextBox = Crear_cuadro_herramienta(2, "txtb_tamano", "", 0, 0)
 
-        l5 = Crear_cuadro_herramienta(4, "lb_hash", "Hash", 0, 1)
-        t5 = Crear_cuadro_herramienta(2, "txtb_hash", "", 0, 0)
+        Dim lb_hash As Label = Crear_cuadro_herramienta(4, "lb_hash", "Hash", 0, 1)
+        Dim txtb_hash As TextBox = Crear_cuadro_herramienta(2, "txtb_hash", "", 0, 0)
 
-        l6 = Crear_cuadro_herramienta(4, "lb_carpetas", "Carpetas", 0, 1)
+        Dim lb_carpetas As Label = Crear_cuadro_herramienta(4, "lb_carpetas", "Carpetas", 0, 1)
 
-        l7 = Crear_cuadro_herramienta(4, "lb_archivos", "Archivos", 0, 1)
+        Dim lb_archivos As Label = Crear_cuadro_herramienta(4, "lb_archivos", "Archivos", 0, 1)
 
-        Dim cb1 As New ComboBox
-        cb1 = Crear_cuadro_herramienta(1, "cb_unidad", "", 0, 1)
+        Dim cb_unidad As ComboBox = Crear_cuadro_herramienta(1, "cb_unidad", "", 0, 1)
 
         Dim spl_directory As New SplitContainer
-        Dim lb1 As New ListBox
-        Dim lb2 As New ListBox
+        Dim LstCarpetas As New ListBox
+        Dim LstArchivos As New ListBox
 
         spl_directory.Dock = DockStyle.Fill
-        lb1.Dock = DockStyle.Fill
-        lb1.Name = "LstCarpetas"
-        lb2.Dock = DockStyle.Fill
-        lb2.Name = "LstArchivos"
+        LstCarpetas.Dock = DockStyle.Fill
+        LstCarpetas.Name = "LstCarpetas"
+        LstArchivos.Dock = DockStyle.Fill
+        LstArchivos.Name = "LstArchivos"
         ' MultiExtended allows several files to be picked with Shift and Ctrl.
-        lb2.SelectionMode = SelectionMode.MultiExtended
+        LstArchivos.SelectionMode = SelectionMode.MultiExtended
         spl_directory.Name = "spl_directory"
 
-        spl_directory.Panel1.Controls.Add(lb1)
-        spl_directory.Panel2.Controls.Add(lb2)
+        spl_directory.Panel1.Controls.Add(LstCarpetas)
+        spl_directory.Panel2.Controls.Add(LstArchivos)
 
-        LlenarUnidades(lb1, cb1)
+        LlenarUnidades(LstCarpetas, cb_unidad)
 
-        tlp_gb_leer_correos.Controls.Add(l1, 0, 0)
-        tlp_gb_leer_correos.Controls.Add(l3, 3, 2)
-        tlp_gb_leer_correos.Controls.Add(t3, 4, 2)
-        tlp_gb_leer_correos.Controls.Add(l4, 3, 1)
-        tlp_gb_leer_correos.Controls.Add(t4, 4, 1)
-        tlp_gb_leer_correos.Controls.Add(l5, 2, 0)
-        tlp_gb_leer_correos.Controls.Add(t5, 3, 0)
-        tlp_gb_leer_correos.SetColumnSpan(t5, 2)
-        tlp_gb_leer_correos.Controls.Add(l6, 0, 2)
-        tlp_gb_leer_correos.Controls.Add(l7, 2, 2)
-        tlp_gb_leer_correos.Controls.Add(cb1, 1, 0)
+        tlp_gb_leer_correos.Controls.Add(lb_unidad, 0, 0)
+        tlp_gb_leer_correos.Controls.Add(lb_total_pag, 3, 2)
+        tlp_gb_leer_correos.Controls.Add(txtb_total_pag, 4, 2)
+        tlp_gb_leer_correos.Controls.Add(lb_tamano, 3, 1)
+        tlp_gb_leer_correos.Controls.Add(txtb_tamano, 4, 1)
+        tlp_gb_leer_correos.Controls.Add(lb_hash, 2, 0)
+        tlp_gb_leer_correos.Controls.Add(txtb_hash, 3, 0)
+        tlp_gb_leer_correos.SetColumnSpan(txtb_hash, 2)
+        tlp_gb_leer_correos.Controls.Add(lb_carpetas, 0, 2)
+        tlp_gb_leer_correos.Controls.Add(lb_archivos, 2, 2)
+        tlp_gb_leer_correos.Controls.Add(cb_unidad, 1, 0)
         tlp_gb_leer_correos.Controls.Add(spl_directory, 0, 3)
         tlp_gb_leer_correos.SetColumnSpan(spl_directory, 5)
         tlp_gb_leer_correos.Controls.Add(lb_origen, 0, 4)
@@ -113,11 +101,11 @@ Partial Public Class Gestor_Documental
 
         ' Handlers are attached after LlenarUnidades, so changes it makes to the lists raise none
         ' of these events.
-        AddHandler lb2.SelectedIndexChanged, AddressOf LstArchivos_SelectedIndexChanged
-        AddHandler lb1.SelectedIndexChanged, AddressOf LstCarpetas_SelectedIndexChanged
-        AddHandler lb1.KeyPress, AddressOf Lst_KeyPress
+        AddHandler LstArchivos.SelectedIndexChanged, AddressOf LstArchivos_SelectedIndexChanged
+        AddHandler LstCarpetas.SelectedIndexChanged, AddressOf LstCarpetas_SelectedIndexChanged
+        AddHandler LstCarpetas.KeyPress, AddressOf Lst_KeyPress
 
-        AddHandler cb1.SelectedIndexChanged, AddressOf cb_unidad_SelectedIndexChanged
+        AddHandler cb_unidad.SelectedIndexChanged, AddressOf cb_unidad_SelectedIndexChanged
 
         gb.Controls.Add(tlp_gb_leer_correos)
 
