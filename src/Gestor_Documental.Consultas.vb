@@ -51,9 +51,8 @@ Partial Public Class Gestor_Documental
         Dim sql_consulta As String = ""
 
         Dim ii As Integer = 0
-        Dim dt_campos_left_join As New DataTable
         ' Sorting by is_principal DESC puts the principal field first in the concatenated text.
-        dt_campos_left_join = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_campos WHERE is_visible_campo_requerido = '1' AND id_gestordocumental = " & id_gestordocumental & " ORDER BY is_principal DESC")
+        Dim dt_campos_left_join As DataTable = consulta_datatable("SELECT * FROM gestorDocumental_gestion_upload_campos WHERE is_visible_campo_requerido = '1' AND id_gestordocumental = " & id_gestordocumental & " ORDER BY is_principal DESC")
         For Each dr As Object In dt_campos_left_join.Rows
             Dim campo_origen As String = ("a" & ii)
             If IsDBNull(dr("tabla_origen_campo")) Then
@@ -99,8 +98,7 @@ Partial Public Class Gestor_Documental
             End If
         Next
         Dim sql_where As String = " WHERE "
-        Dim dt_campos_requeridos As New DataTable
-        dt_campos_requeridos = consulta_datatable("Select * FROM gestorDocumental_gestion_upload_campos WHERE is_visible_campo_requerido = '1' AND id_gestordocumental = " & id_gestordocumental)
+        Dim dt_campos_requeridos As DataTable = consulta_datatable("Select * FROM gestorDocumental_gestion_upload_campos WHERE is_visible_campo_requerido = '1' AND id_gestordocumental = " & id_gestordocumental)
         For Each dr As Object In dt_campos_requeridos.Rows
             Dim valores_dr As New Object
             For Each bt As Control In ObtenerControles(Of Button)(tlp_campos_req)
@@ -151,10 +149,9 @@ Partial Public Class Gestor_Documental
 
     Public Function existe_cola(ByVal id_upload As Integer) As Boolean
         Dim existe As Boolean = False
-        Dim id_cola As String = ""
         ' "In the queue" means neither deleted nor handled. doc_gestionado checks the handled
         ' case, so the two never both return True for the same row.
-        id_cola = consulta_string("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE (f_eliminar IS NULL AND f_gestionar IS NULL) AND id_upload = " & id_upload, "id_colaupload")
+        Dim id_cola As String = consulta_string("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE (f_eliminar IS NULL AND f_gestionar IS NULL) AND id_upload = " & id_upload, "id_colaupload")
         If IsNumeric(id_cola) Then
             existe = True
         End If
@@ -163,8 +160,7 @@ Partial Public Class Gestor_Documental
 
     Public Function doc_gestionado(ByVal id_upload As Integer) As Boolean
         Dim existente As Boolean = False
-        Dim id_colaupload As String = ""
-        id_colaupload = consulta_string("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE f_gestionar IS NOT NULL AND f_eliminar IS NULL AND id_upload = " & id_upload, "id_colaupload")
+        Dim id_colaupload As String = consulta_string("SELECT id_colaupload FROM gestorDocumental_gestion_upload_cola WHERE f_gestionar IS NOT NULL AND f_eliminar IS NULL AND id_upload = " & id_upload, "id_colaupload")
         If IsNumeric(id_colaupload) Then
             existente = True
         End If
@@ -182,10 +178,9 @@ Partial Public Class Gestor_Documental
 
         r = conexion_gd.consulta(sql)
         While r.Read
-            Dim id_r As String = ""
             ' The query must return columns named "id" and "cod". Repeated entries are dropped and
             ' the first order is kept.
-            id_r = "(" & r.Item("id") & ") " & r.Item("cod")
+            Dim id_r As String = "(" & r.Item("id") & ") " & r.Item("cod")
             If Not lista.Contains(id_r) Then
                 lista.Add(id_r)
             End If
@@ -217,13 +212,11 @@ Partial Public Class Gestor_Documental
 
         Dim conexion_gd As New Conexion
         Dim r As MySqlDataReader
-        Dim da As MySqlDataAdapter
 
         If conexion_gd.isOpen = False Then
             conexion_gd.abrirConexion()
         End If
 
-        da = New MySqlDataAdapter(sql, conexion_gd.conexion)
         r = conexion_gd.consulta(sql)
 
         If Not r.HasRows Then
@@ -294,9 +287,8 @@ Partial Public Class Gestor_Documental
     End Sub
 
     Public Function Cuadro_herramientas(ByVal tabla As String, ByVal campo_id As String, ByVal campo_cod As String, ByVal id_cuadro_herramienta As Integer, ByVal isenable As String) As Object
-        Dim cuadro_herramienta As New Object
-        Dim dt As New DataTable
-        cuadro_herramienta = Crear_cuadro_herramienta(id_cuadro_herramienta, "obj_" & campo_cod, "", 0, isenable)
+        Dim dt As DataTable
+        Dim cuadro_herramienta As Object = Crear_cuadro_herramienta(id_cuadro_herramienta, "obj_" & campo_cod, "", 0, isenable)
 
         If id_cuadro_herramienta = 1 Then
             'Convertimos el cuadro herramienta con un combobox
@@ -307,7 +299,6 @@ Partial Public Class Gestor_Documental
             cargar_combobox(cb, dt, "cod", "id")
             ' The SELECT is kept in Tag so cb_autobusqueda can reuse it with a HAVING filter.
             cb.Tag = sql
-            cuadro_herramienta = cb
         End If
 
         Return cuadro_herramienta
@@ -434,8 +425,7 @@ Partial Public Class Gestor_Documental
 
     Public Sub borrar_archivo_visor()
         For Each pdf_view As Control In ObtenerControles(Of AxAcroPDF)(pnl_visor)
-            Dim Adobe_Reader As New AxAcroPDF
-            Adobe_Reader = pdf_view
+            Dim Adobe_Reader As AxAcroPDF = pdf_view
             If Adobe_Reader.src.Contains("C:\Gestor_Documental\Descargas\") Then
                 ' Only files whose viewer path points into the download folder are deleted, by the
                 ' name after the last backslash. File.Delete does not throw when the file is
@@ -497,7 +487,6 @@ Partial Public Class Gestor_Documental
         Dim conexion_gd As New Conexion
         Dim codigo As Integer
         Dim r As MySqlDataReader
-        Dim da As MySqlDataAdapter
 
         If conexion_gd.isOpen = False Then
             conexion_gd.abrirConexion()
@@ -505,7 +494,6 @@ Partial Public Class Gestor_Documental
         ' The new id comes back from LAST_INSERT_ID() on the same connection. The result is -1
         ' when no row is returned, and 0 when the row holds null.
         sql &= "; SELECT LAST_INSERT_ID()"
-        da = New MySqlDataAdapter(sql, conexion_gd.conexion)
         r = conexion_gd.consulta(sql)
 
         If Not r.HasRows Then
@@ -565,17 +553,14 @@ Partial Public Class Gestor_Documental
         Dim valor As String = ""
 
         If TypeOf obj Is TextBox Then
-            Dim tb As New TextBox
-            tb = obj
+            Dim tb As TextBox = obj
             ' Text boxes may hold "(id) cod", and only the id is used as the filter value.
             valor = id_dato(tb.Text)
         ElseIf TypeOf obj Is ComboBox Then
-            Dim cb As New ComboBox
-            cb = obj
+            Dim cb As ComboBox = obj
             valor = cb.SelectedValue
         ElseIf TypeOf obj Is DateTimePicker Then
-            Dim dtp As New DateTimePicker
-            dtp = obj
+            Dim dtp As DateTimePicker = obj
             ' The yyyy-MM-dd form matches a MySQL DATE literal in the WHERE clause.
             valor = dtp.Value.ToString("yyyy-MM-dd")
         End If
