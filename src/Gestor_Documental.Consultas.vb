@@ -237,7 +237,6 @@ Partial Public Class Gestor_Documental
 
     Public Sub cb_autobusqueda(ByVal cb As ComboBox)
         If cb.Text = "" Then Exit Sub
-        Dim dt As New DataTable
         Dim p = cb.Text.Split(New Char() {" "c}).Count - 1
         Dim sentencia As String = ""
         Dim palabrareserva As String = ""
@@ -248,23 +247,11 @@ Partial Public Class Gestor_Documental
             Dim palabrasplit As String = MySqlHelper.EscapeString(cb.Text.Split(New Char() {" "c})(i).Trim)
 
             If i = 0 Then
-                Dim x As Integer = 0
-                If x = 0 Then
-                    palabrareserva = "cod like '%" & palabrasplit & "%'"
-                Else
-                    palabrareserva &= " or cod like '%" & palabrasplit & "%'"
-                End If
-                x += 1
+                palabrareserva = "cod like '%" & palabrasplit & "%'"
 
                 sentencia = "(" & palabrareserva & ")"
             Else
-                Dim x As Integer = 0
-                If x = 0 Then
-                    palabrareserva = "cod like '%" & palabrasplit & "%'"
-                Else
-                    palabrareserva &= " or cod like '%" & palabrasplit & "%'"
-                End If
-                x += 1
+                palabrareserva = "cod like '%" & palabrasplit & "%'"
 
                 sentencia &= "and (" & palabrareserva & ")"
             End If
@@ -275,7 +262,7 @@ Partial Public Class Gestor_Documental
         ' The words are applied with HAVING because "cod" is an alias defined in the SELECT stored
         ' in cb.Tag, and MySQL lets HAVING refer to select aliases. "ab cd" becomes "(cod like
         ' '%ab%')and (cod like '%cd%')".
-        dt = consulta_datatable(cb.Tag & " HAVING " & sentencia)
+        Dim dt As DataTable = consulta_datatable(cb.Tag & " HAVING " & sentencia)
         If dt.Rows.Count > 0 Then
             cb.DataSource = dt
         Else
