@@ -10,8 +10,7 @@ Partial Public Class Gestor_Documental
     Public Function update_insert_select_tabla(dt As DataTable, tabla As String, campo_id As String, id As Integer) As Integer
         Dim hay_modificacion As Boolean = False
         'Obtener el elemento viejo
-        Dim dt_final As New DataTable
-        dt_final = consulta_datatable("SELECT * FROM " & tabla & " WHERE f_eliminar IS NULL AND " & campo_id & " = " & id)
+        Dim dt_final As DataTable = consulta_datatable("SELECT * FROM " & tabla & " WHERE f_eliminar IS NULL AND " & campo_id & " = " & id)
 
         'Obtener elemento_nuevo
         Dim elemento_nuevo As New Hashtable
@@ -20,8 +19,7 @@ Partial Public Class Gestor_Documental
         Next
 
         'Obtiene los nombres de las columnas junto a su tipo
-        Dim dt_columnas As New DataTable
-        dt_columnas = consulta_datatable("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='intranet' and TABLE_NAME = '" & tabla & "'")
+        Dim dt_columnas As DataTable = consulta_datatable("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='intranet' and TABLE_NAME = '" & tabla & "'")
         Dim elemento_tipos As New Hashtable
         For Each row_D As DataRow In dt_columnas.Rows
             elemento_tipos.Add(row_D("COLUMN_NAME"), row_D("DATA_TYPE"))
@@ -157,8 +155,7 @@ Siguiente:
         Return columna
     End Function
     Public Function seleccionarDentroTabla(selectFilter As String, dt As DataTable) As DataTable
-        Dim dt_final As New DataTable
-        dt_final = dt.Clone
+        Dim dt_final As DataTable = dt.Clone
         Dim drcol As DataRow() = dt.Select(selectFilter)
         For Each dr In drcol
             dt_final.ImportRow(dr)
@@ -216,8 +213,6 @@ Siguiente:
         LstArchivos.Items.Clear()
         For Each strArchivo As String In strArchivos
             Dim infoArchivo As New System.IO.FileInfo(strArchivo)
-            Dim BlnVisible As Boolean
-            BlnVisible = True
             LstArchivos.Items.Add(infoArchivo.Name)
         Next
 
@@ -245,8 +240,6 @@ Siguiente:
             For Each strCarpeta As String In strCarpetas
 
                 Dim infoCarpeta As New System.IO.DirectoryInfo(strCarpeta)
-                Dim BlnVisible As Boolean
-                BlnVisible = True
 
                 LstCarpetas.Items.Add(infoCarpeta.Name)
             Next
@@ -307,9 +300,7 @@ Siguiente:
 
     End Sub
     Private Sub cb_unidad_SelectedIndexChanged(sender As Object, e As EventArgs)
-        Dim UnidadElegida As New ComboBox
-
-        UnidadElegida = CType(sender, ComboBox)
+        Dim UnidadElegida As ComboBox = CType(sender, ComboBox)
 
         Dim Disco As String
         Disco = UnidadElegida.SelectedItem
@@ -346,14 +337,13 @@ Siguiente:
         My.Settings.Save()
         My.Settings.Reload()
 
-        LlenarCarpetas(CStr(Disco), LstCarpetas) 'Se llena la cadena con el elemento elegido y se llena el formulario con el contenido
+        LlenarCarpetas(Disco, LstCarpetas) 'Se llena la cadena con el elemento elegido y se llena el formulario con el contenido
         LlenarArchivos(LstCarpetas, LstArchivos)
 
     End Sub
     Public Sub LstCarpetas_SelectedIndexChanged(sender As Object, e As EventArgs)
 
-        Dim LstCarpetas As New ListBox
-        LstCarpetas = CType(sender, ListBox)
+        Dim LstCarpetas As ListBox = CType(sender, ListBox)
 
         Dim LstArchivos As New ListBox
         For Each control As Control In ObtenerControles(Of ListBox)(tlp_archivos)
@@ -380,7 +370,7 @@ Siguiente:
         strCarpetas = System.IO.Directory.GetDirectories(System.IO.Directory.GetCurrentDirectory) 'Variable strCarpetas y estableciendo sus rutas evaluando con el método GetCurrentDirectory del método System.IO.Directory
         LstCarpetas.Items.Clear()
 
-        If System.IO.Directory.GetCurrentDirectory <> System.IO.Directory.GetDirectoryRoot(CStr(carpeta)) Then 'La propiedad current.Directory nos devuelve un string con la ruta de la carpeta en la que estamos posicionados. La propiedad  System.IO.Directory.GetDirectoryRoot nos la Raiz de la Unidad.
+        If System.IO.Directory.GetCurrentDirectory <> System.IO.Directory.GetDirectoryRoot(carpeta) Then 'La propiedad current.Directory nos devuelve un string con la ruta de la carpeta en la que estamos posicionados. La propiedad  System.IO.Directory.GetDirectoryRoot nos la Raiz de la Unidad.
 
             LstCarpetas.Items.Add("..")
 
@@ -388,8 +378,6 @@ Siguiente:
 
         For Each strCarpeta As String In strCarpetas 'Va iterando para cada elemento del Array, en cada iteración asigna un nuevo elemento del Array a la variable strCarpeta y se repite tantas veces como elementos haya en el Array
             Dim infoCarpeta As New System.IO.DirectoryInfo(strCarpeta) 'Recuperando la información de cada carpeta, crear un objeto InfoCarpetas
-            Dim BlnVisible As Boolean
-            BlnVisible = True
             LstCarpetas.Items.Add(infoCarpeta.Name)
         Next
 
@@ -439,19 +427,16 @@ Siguiente:
             tlp_multiples.Controls.Remove(tlp_multiples.GetControlFromPosition(0, 1))
         End If
 
-        Dim dtg_multiple As New DataGridView
-
-        dtg_multiple = llenar_dtg_multiple(1)
+        Dim dtg_multiple As DataGridView = llenar_dtg_multiple(1)
         tlp_multiples.Controls.Add(dtg_multiple, 0, 1)
         tlp_multiples.SetColumnSpan(dtg_multiple, 2)
 
     End Sub
     Public Sub Lst_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        Dim Lst = New ListBox
         Dim strCarpetas() As String = System.IO.Directory.GetDirectories(System.IO.Directory.GetCurrentDirectory) 'Para verificar los caracteres de la Carpeta o Archivo que se está buscando
 
-        Lst = CType(sender, ListBox) 'Convirtiendo el parámetro sender a tipo ListBox
+        Dim Lst As ListBox = CType(sender, ListBox) 'Convirtiendo el parámetro sender a tipo ListBox
         Lst.Items.Clear() 'Cada vez que se presione una tecla, se va a borrar su contenido para volver a buscar
 
         If e.KeyChar = Chr(Keys.Escape) Then 'Si se presiona ESC
@@ -461,8 +446,6 @@ Siguiente:
 
             For Each strCarpeta As String In strCarpetas
                 Dim infoCarpeta As New System.IO.DirectoryInfo(strCarpeta)
-                Dim BlnVisible As Boolean
-                BlnVisible = True
                 Lst.Items.Add(infoCarpeta.Name)
             Next
 
@@ -481,8 +464,6 @@ Siguiente:
             For Each strCarpeta As String In strCarpetas
 
                 Dim infoCarpeta As New System.IO.DirectoryInfo(strCarpeta)
-                Dim BlnVisible As Boolean
-                BlnVisible = True
                 If infoCarpeta.Name.Contains(cadena_busqueda) Then
                     Lst.Items.Add(infoCarpeta.Name)
                 End If
