@@ -164,17 +164,17 @@ Siguiente:
     End Function
     Public Function archivo_completo_para_archivar_por_tipo_fichero(hsh As Hashtable, id_tipo_fichero As Integer) As Boolean
         Dim completo As Boolean = False
-        Dim incompleto As Boolean = True
+        Dim todos_con_valor As Boolean = True
 
         Dim id_gestordocumental_actual As Integer = consulta_string("SELECT id_gestordocumental FROM gestorDocumental_gestion_upload WHERE id_tipo_fichero = " & id_tipo_fichero, "id_gestordocumental")
         For Each item As DictionaryEntry In hsh
             If Not IsNothing(item.Value) AndAlso item.Value.ToString() <> "" Then
 
             Else
-                incompleto = False
+                todos_con_valor = False
             End If
         Next
-        If incompleto Then
+        If todos_con_valor Then
             completo = True
         End If
 
