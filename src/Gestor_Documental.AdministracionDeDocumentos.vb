@@ -10,8 +10,7 @@ Partial Public Class Gestor_Documental
     ''' builds the full path from the selected item name.
     ''' </summary>
     Public Sub LstArchivos_SelectedIndexChanged(sender As Object, e As EventArgs)
-        Dim LstArchivos As New ListBox
-        LstArchivos = CType(sender, ListBox)
+        Dim LstArchivos As ListBox = CType(sender, ListBox)
         Dim ruta_dir As String = Directory.GetCurrentDirectory.ToString
         Dim lb_origen As New Label
         For Each b As Control In ObtenerControles(Of Label)(tlp_archivos)
@@ -29,8 +28,7 @@ Partial Public Class Gestor_Documental
     End Sub
 
     Sub LstCola_SelectedIndexChanged(sender As Object, e As EventArgs)
-        Dim LstCola As New ListBox
-        LstCola = CType(sender, ListBox)
+        Dim LstCola As ListBox = CType(sender, ListBox)
 
 
         If LstCola.SelectedItem.ToString <> "" Then
@@ -218,7 +216,6 @@ Partial Public Class Gestor_Documental
             Dim ficheros() As String = System.IO.Directory.GetFiles(System.IO.Directory.GetCurrentDirectory())
             For Each fichero As String In ficheros
                 Dim archivo As New FileInfo(fichero)
-                Dim opened As Boolean = True
                 dtg_multiple.Rows.Add(archivo.Name)
             Next
         ElseIf origen = 0 Then
@@ -265,8 +262,7 @@ Partial Public Class Gestor_Documental
             Exit Sub
         End If
 
-        Dim dtg_multiple As New DataGridView
-        dtg_multiple = CType(sender, DataGridView)
+        Dim dtg_multiple As DataGridView = CType(sender, DataGridView)
         Dim txt_archivo As String = dtg_multiple.CurrentRow.Cells("Archivo").Value
         Dim LstArchivos As New ListBox
         Dim LstCola As New ListBox
@@ -349,7 +345,6 @@ Partial Public Class Gestor_Documental
         Next
         ' A button with Tag 1 marks the group as chosen; without one the result is -1.
         For Each radiobuton As Control In ObtenerControles(Of Button)(subir_fichero)
-            Dim btn_nombre_empl As New Button
             If radiobuton.Tag = 1 Then
                 boton_pulsado = 1
             End If
@@ -386,7 +381,6 @@ Partial Public Class Gestor_Documental
         Next
 
         For Each radiobuton As Control In ObtenerControles(Of Button)(gb_delegaciones)
-            Dim btn_area As New Button
             If radiobuton.Tag = 1 Then
 
                 boton_pulsado = 1
@@ -512,8 +506,7 @@ Partial Public Class Gestor_Documental
     ''' </summary>
     Sub enviar_documento_a_coladoc(sender As Object, e As EventArgs)
 
-        Dim tabla_audit As New Hashtable
-        tabla_audit = colas_seleccionadas()
+        Dim tabla_audit As Hashtable = colas_seleccionadas()
         Dim contador_colas_audit As Integer = 0
         For Each elemento_hash_aud In tabla_audit
             Dim datos_hash_aud As DictionaryEntry = elemento_hash_aud
