@@ -154,9 +154,9 @@ Partial Public Class Gestor_Documental
     Function llenar_dtg_multiple(origen As String) As DataGridView
         Dim dtg_multiple As New DataGridView
         Dim cod_tipo_fichero As Integer
-        Dim gb_openfile_directory As New GroupBox
+        Dim gb_tipos_ficheros As New GroupBox
         Dim gb_dtg_multiple As New GroupBox
-        Dim id_tipo_fichero As Button = New Button
+        Dim bt_tipo_fichero As Button = New Button
 
 
         For Each c As Control In ObtenerControles(Of GroupBox)(tlp_archivos)
@@ -172,18 +172,18 @@ Partial Public Class Gestor_Documental
         Next
         For Each tp As Control In ObtenerControles(Of GroupBox)(tlp_modulos)
             If tp.Name = "tipos_ficheros" Then
-                gb_openfile_directory = CType(tp, GroupBox)
+                gb_tipos_ficheros = CType(tp, GroupBox)
                 Exit For
             End If
         Next
 
-        For Each botones_tipo As Control In ObtenerControles(Of Button)(gb_openfile_directory)
+        For Each botones_tipo As Control In ObtenerControles(Of Button)(gb_tipos_ficheros)
             ' The selected type button is marked with Tag "1" and carries its numeric code in
             ' Name; if none is marked, cod_tipo_fichero stays 0.
             If botones_tipo.Tag = "1" Then
-                id_tipo_fichero = CType(botones_tipo, Button)
+                bt_tipo_fichero = CType(botones_tipo, Button)
 
-                cod_tipo_fichero = CInt(id_tipo_fichero.Name)
+                cod_tipo_fichero = CInt(bt_tipo_fichero.Name)
                 Exit For
             End If
         Next
@@ -331,20 +331,20 @@ Partial Public Class Gestor_Documental
 
     Function cola_empleado() As Integer
         Dim boton_pulsado As Integer = 0
-        Dim subir_fichero As New GroupBox 'empleados
+        Dim grupo_empleados As New GroupBox 'empleados
         Dim txt_buscar_nombre As New TextBox 'empleados
         For Each gb_empleados As Control In ObtenerControles(Of GroupBox)(tlp_modulos)
             If gb_empleados.Name = "gb_empleados" Then
-                subir_fichero = CType(gb_empleados, GroupBox)
+                grupo_empleados = CType(gb_empleados, GroupBox)
             End If
         Next
-        For Each buscar_nombre_txt As Control In ObtenerControles(Of TextBox)(subir_fichero)
+        For Each buscar_nombre_txt As Control In ObtenerControles(Of TextBox)(grupo_empleados)
             If buscar_nombre_txt.Name = "txt_nombre" Then
                 txt_buscar_nombre = CType(buscar_nombre_txt, TextBox)
             End If
         Next
         ' A button with Tag 1 marks the group as chosen; without one the result is -1.
-        For Each radiobuton As Control In ObtenerControles(Of Button)(subir_fichero)
+        For Each radiobuton As Control In ObtenerControles(Of Button)(grupo_empleados)
             If radiobuton.Tag = 1 Then
                 boton_pulsado = 1
             End If
@@ -470,18 +470,18 @@ Partial Public Class Gestor_Documental
     End Function
 
     Function cola_tipo_fichero() As Integer
-        Dim gb_openfile_ficheros As New GroupBox
+        Dim gb_tipos_ficheros As New GroupBox
         Dim btn_tipo_ficheros As New Button
         Dim boton_pulsado As Integer = 0
 
         For Each c As Control In ObtenerControles(Of GroupBox)(tlp_modulos)
             If c.Name = "tipos_ficheros" Then
-                gb_openfile_ficheros = CType(c, GroupBox)
+                gb_tipos_ficheros = CType(c, GroupBox)
 
             End If
         Next
 
-        For Each radiobuton As Control In ObtenerControles(Of Button)(gb_openfile_ficheros)
+        For Each radiobuton As Control In ObtenerControles(Of Button)(gb_tipos_ficheros)
             If radiobuton.Tag = 1 Then
                 btn_tipo_ficheros = CType(radiobuton, Button)
                 boton_pulsado = 1
