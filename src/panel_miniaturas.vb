@@ -36,12 +36,12 @@ Public Class panel_miniaturas
         Me.pb_pagina_pdf.Image = Me.img_1
 
         ' Obtener el formulario DividirPdf que contiene la miniatura y asignar el controlador de eventos
-        Dim a As DividirPdf = Me.FindForm()
+        Dim formulario As DividirPdf = Me.FindForm()
 
         ' Registrar el controlador de evento en el formulario DividirPdf
-        AddHandler Me.bt_ok.Click, AddressOf a.miniaturas
-        AddHandler Me.bt_reptir_inicio.Click, AddressOf a.miniaturas
-        AddHandler Me.bt_reptir_final.Click, AddressOf a.miniaturas
+        AddHandler Me.bt_ok.Click, AddressOf formulario.miniaturas
+        AddHandler Me.bt_reptir_inicio.Click, AddressOf formulario.miniaturas
+        AddHandler Me.bt_reptir_final.Click, AddressOf formulario.miniaturas
 
     End Sub
 
@@ -52,14 +52,14 @@ Public Class panel_miniaturas
     ''' </summary>
     Private Sub bt_ok_Click(sender As Object, e As EventArgs) Handles bt_ok.Click
 
-        Dim a As Button = CType(sender, Button)
+        Dim bt As Button = CType(sender, Button)
 
         ' The designer sets Tag to the string "0", while clicks store the integer 0 or 1; the
         ' loose comparison treats both forms of zero as off.
-        If a.Tag = 0 Then
-            a.Tag = 1
-            a.BackColor = Color.Red
-            For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+        If bt.Tag = 0 Then
+            bt.Tag = 1
+            bt.BackColor = Color.Red
+            For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                 ' Buttons are matched by Name, so renaming one in the designer quietly takes it
                 ' out of these rules.
                 If it.Name = "bt_reptir_inicio" Or it.Name = "bt_reptir_final" Then
@@ -71,9 +71,9 @@ Public Class panel_miniaturas
                 End If
             Next
         Else
-            a.Tag = 0
-            a.BackColor = SystemColors.Control
-            For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+            bt.Tag = 0
+            bt.BackColor = SystemColors.Control
+            For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                 If it.Name = "bt_reptir_inicio" Or it.Name = "bt_reptir_final" Then
                     it.Enabled = True
                     it.BackColor = SystemColors.Control
@@ -89,12 +89,12 @@ Public Class panel_miniaturas
     ''' </summary>
     Private Sub bt_reptir_inicio_Click(sender As Object, e As EventArgs) Handles bt_reptir_inicio.Click
 
-        Dim a As Button = CType(sender, Button)
+        Dim bt As Button = CType(sender, Button)
 
-        If a.Tag = 0 Then
-            a.Tag = 1
-            a.BackColor = Color.PaleGreen
-            For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+        If bt.Tag = 0 Then
+            bt.Tag = 1
+            bt.BackColor = Color.PaleGreen
+            For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                 If it.Name = "bt_ok" Then
                     it.Enabled = False
                     it.BackColor = SystemColors.Control
@@ -102,12 +102,12 @@ Public Class panel_miniaturas
                 End If
             Next
         Else
-            a.Tag = 0
-            a.BackColor = SystemColors.Control
+            bt.Tag = 0
+            bt.BackColor = SystemColors.Control
             ' Both repeat marks can be on at the same time, so OK is re-enabled only when neither
             ' is on.
             If Me.bt_reptir_final.Tag = 0 Then
-                For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+                For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                     If it.Name = "bt_ok" Then
                         it.Enabled = True
                         it.BackColor = SystemColors.Control
@@ -124,12 +124,12 @@ Public Class panel_miniaturas
     ''' </summary>
     Private Sub bt_reptir_final_Click(sender As Object, e As EventArgs) Handles bt_reptir_final.Click
 
-        Dim a As Button = CType(sender, Button)
+        Dim bt As Button = CType(sender, Button)
 
-        If a.Tag = 0 Then
-            a.Tag = 1
-            a.BackColor = Color.PaleGreen
-            For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+        If bt.Tag = 0 Then
+            bt.Tag = 1
+            bt.BackColor = Color.PaleGreen
+            For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                 If it.Name = "bt_ok" Then
                     it.Enabled = False
                     it.BackColor = SystemColors.Control
@@ -137,10 +137,10 @@ Public Class panel_miniaturas
                 End If
             Next
         Else
-            a.Tag = 0
-            a.BackColor = SystemColors.Control
+            bt.Tag = 0
+            bt.BackColor = SystemColors.Control
             If Me.bt_reptir_inicio.Tag = 0 Then
-                For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+                For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
                     If it.Name = "bt_ok" Then
                         it.Enabled = True
                         it.BackColor = SystemColors.Control
@@ -157,8 +157,8 @@ Public Class panel_miniaturas
     ''' </summary>
     Private Sub bt_desbloquear_Click(sender As Object, e As EventArgs) Handles bt_desbloquear.Click
 
-        Dim a As Button = CType(sender, Button)
-        For Each it As Control In ObtenerControles(Of Button)(a.Parent)
+        Dim bt As Button = CType(sender, Button)
+        For Each it As Control In ObtenerControles(Of Button)(bt.Parent)
             ' Every other button is re-enabled and reset to off, including OK, which returns the
             ' tile to its starting state.
             If it.Name <> "bt_desbloquear" Then
