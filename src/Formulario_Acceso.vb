@@ -9,7 +9,7 @@ Public Class Formulario_Acceso
     Dim lect As MySqlConnector.MySqlDataReader
 
 
-    Private Sub Panelinicio_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Formulario_Acceso_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If My.Settings.ChkUser Then
             email.Text = My.Settings.StrUser
             Me.password.Select()

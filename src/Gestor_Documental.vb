@@ -230,7 +230,7 @@ Partial Public Class Gestor_Documental
         Return ruta & "\"
     End Function
 
-    Private Sub Gestion_documentacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Gestor_Documental_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Obtener delegacion
         delegacion_auth_id = consulta_string("WITH d as (SELECT d.id_delegacion, d.delegacion FROM delegaciones as d), 
@@ -299,7 +299,7 @@ WHERE e.cod_empleado = '" & MySqlHelper.EscapeString(_auth_id) & "'", "delegacio
         End Sub))
 
     End Sub
-    Private Sub Gestion_documentacion_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
+    Private Sub Gestor_Documental_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         Dim conexion_bd As New Conexion
         If Not conexion_bd.isOpen Then
             conexion_bd.abrirConexion()
